@@ -97,7 +97,7 @@ Public Class clsItem
             Dim i As Long
 
             If IsDate(PurchaseDate) Then
-                i = DateDiff(DateInterval.Day, PurchaseDate, Date.Today)
+                i = DateDiff(DateInterval.Day, CDate(PurchaseDate), Date.Today)
                 r = Math.Round(i / 365, 1)
             End If
             Return r

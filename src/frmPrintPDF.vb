@@ -2,6 +2,8 @@ Imports PdfSharp
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
 Imports System.IO
+Imports Brushes = PdfSharp.Drawing.XBrushes
+Imports Pens = PdfSharp.Drawing.XPens
 
 Public Class frmPrintPDF
 
@@ -1547,7 +1549,7 @@ ShowExcel:
                     End Try
                     seq += 1
 
-                    Dim bmap As Drawing.Bitmap
+                    Dim bmap As System.Drawing.Bitmap
                     If chkGrayScale.Checked Then
                         bmap = GrayScaleImage(System.Drawing.Image.FromFile(item.PictureFile))
                         ' The image is re-saved beside the original with "_R" appended, grayscale

@@ -160,4 +160,13 @@ Module modFaceBook
 
     End Function
 
+    ''' <summary>
+    ''' Tells the user when no network is available, so the online features are skipped this time.
+    ''' </summary>
+    Public Sub OnlineCheck()
+        If My.Computer.Network.IsAvailable = False Then
+            MsgBox("No network connection was found." & vbCrLf & "The online features of SelnoLin are skipped this time.", MsgBoxStyle.Information, "Offline")
+        End If
+    End Sub
+
 End Module

@@ -1,0 +1,3 @@
+Public Class frmPleaseWait
+
+End Class
