@@ -107,6 +107,8 @@ Public Class clsProperty
                 Dim f As IO.DirectoryInfo
 
                 dirs = roomDir.GetDirectories()
+                ' Sorted by name, as Windows lists them, so rooms keep their order on every system.
+                Array.Sort(dirs, Function(a, b) String.Compare(a.Name, b.Name, StringComparison.OrdinalIgnoreCase))
 
                 Dim r As clsRoom
                 For Each f In dirs

@@ -20,6 +20,8 @@ Public Class clsRoom
             Dim di As New DirectoryInfo(DataPath)
             Dim rgFiles() As FileInfo
             rgFiles = di.GetFiles("I_*")
+            ' Sorted by name, as Windows lists them, so items keep their order on every system.
+            Array.Sort(rgFiles, Function(a, b) String.Compare(a.Name, b.Name, StringComparison.OrdinalIgnoreCase))
             For Each File As FileInfo In rgFiles
                 ' Only names whose text after "I_" is numeric load, so I_0007 becomes index 7.
                 If IsNumeric(Mid(File.Name, 3, Len(File.Name) - 2)) Then

@@ -62,7 +62,7 @@ Public Class frmCompanyInfo
                 If Len(comp.ImagePath) > 0 Then
                     Try
                         ' Image.FromFile keeps this file open while the picture is shown.
-                        picImage.Image = Image.FromFile(comp.DataPath & "\" & "" & comp.ImagePath)
+                        picImage.Image = Image.FromFile(IO.Path.GetFullPath(comp.DataPath & "\" & "" & comp.ImagePath))
                     Catch ex As Exception
                         'if there's an error eg. image path wrong, no access, then clear the path from Comp Class
                         comp.ImagePath = ""

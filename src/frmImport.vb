@@ -273,7 +273,7 @@ Public Class frmImport
 
                                     objProperty.State = xmlfileReader.Value
 
-                                Case Is = "ZIP"
+                                Case Is = "Zip"
 
                                     objProperty.ZIP = xmlfileReader.Value
 

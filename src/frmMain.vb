@@ -299,7 +299,7 @@ Public Class frmMain
             If (Len(Trim(Item.PictureFile)) > 0) And File.Exists(Item.PictureFile) Then
                 ' Row height 90 matches the 160 x 90 thumbnail made by ReSizeImage.
                 gvItems.Rows(RowCount).Height = 90
-                gvItems.Rows(RowCount).Cells("Picture").Value = ReSizeImage(Image.FromFile(Item.PictureFile))
+                gvItems.Rows(RowCount).Cells("Picture").Value = ReSizeImage(Image.FromFile(IO.Path.GetFullPath(Item.PictureFile)))
             End If
 
             bActionExists = False
@@ -361,7 +361,7 @@ Public Class frmMain
 
         If (Len(Trim(aItem.PictureFile)) > 0) And File.Exists(aItem.PictureFile) Then
             gvRow.Height = 90
-            gvRow.Cells("Picture").Value = ReSizeImage(Image.FromFile(aItem.PictureFile))
+            gvRow.Cells("Picture").Value = ReSizeImage(Image.FromFile(IO.Path.GetFullPath(aItem.PictureFile)))
         Else
             gvRow.Height = gvItems.RowTemplate.Height
             gvRow.Cells("Picture").Value = Nothing
@@ -1106,7 +1106,7 @@ Public Class frmMain
 
                         Dim inote As New frmNote
 
-                        inote.lblItem.Text = "Item # " & gvItems.Rows(e.RowIndex).Cells(0).Value & "   " & gvItems.Rows(e.RowIndex).Cells(3).Value
+                        inote.lblItem.Text = "Item # " & gvItems.Rows(e.RowIndex).Cells(0).Value & "   " & gvItems.Rows(e.RowIndex).Cells(4).Value
                         inote.ItemIndex = Index
 
                         inote.ShowDialog()
@@ -1207,6 +1207,11 @@ Public Class frmMain
     End Sub
 
     Private Sub gvItems_UserDeletedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles gvItems.UserDeletedRow
+
+        ' Mono also raises this for the new row when the window is created, and no item was deleted.
+        If e.Row.IsNewRow Then
+            Exit Sub
+        End If
 
         ' The whole grid is reloaded, because renumbering changes the Item column and Tag of the
         ' rows after the deleted one.

@@ -61,7 +61,7 @@ Public Class frmPrint
             Try
                 ' If the image fails to load, the width stays 0 and the company text starts at x
                 ' 25.
-                picImage = Image.FromFile(myCompanyInfo.DataPath & "\" & myCompanyInfo.ImagePath)
+                picImage = Image.FromFile(IO.Path.GetFullPath(myCompanyInfo.DataPath & "\" & myCompanyInfo.ImagePath))
                 myImageWidth = picImage.Width
                 myImageHeight = picImage.Height
 

@@ -1551,13 +1551,13 @@ ShowExcel:
 
                     Dim bmap As System.Drawing.Bitmap
                     If chkGrayScale.Checked Then
-                        bmap = GrayScaleImage(System.Drawing.Image.FromFile(item.PictureFile))
+                        bmap = GrayScaleImage(System.Drawing.Image.FromFile(Path.GetFullPath(item.PictureFile)))
                         ' The image is re-saved beside the original with "_R" appended, grayscale
                         ' when chosen. It is drawn from that copy and then deleted.
-                        bmap.Save(item.PictureFile & "_R")
+                        bmap.Save(Path.GetFullPath(item.PictureFile & "_R"))
                     Else
-                        bmap = CType(System.Drawing.Image.FromFile(item.PictureFile), System.Drawing.Bitmap)
-                        bmap.Save(item.PictureFile & "_R")
+                        bmap = CType(System.Drawing.Image.FromFile(Path.GetFullPath(item.PictureFile)), System.Drawing.Bitmap)
+                        bmap.Save(Path.GetFullPath(item.PictureFile & "_R"))
                     End If
                     DrawPicture(gfx, ImgRect, item.PictureFile & "_R")
                     Try

@@ -132,7 +132,7 @@ Public Class frmProperty
         For Each objStatement As clsStatement In colStatements
             If objStatement.Name = myProperty.OpeningStatement Then myStatement = objStatement
         Next
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub txtClaimNumber_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClaimNumber.TextChanged

@@ -185,14 +185,14 @@ Public Class frmStatements
     End Sub
 
     Private Function IsInStatementsFolder(ByVal FileName As String) As Boolean
-        ' The trailing "\" stops a sibling folder such as "S_StatementsOld" from passing the
+        ' The trailing separator stops a sibling folder such as "S_StatementsOld" from passing the
         ' prefix test.
-        Dim Folder As String = IO.Path.GetFullPath(myPath & "\S_Statements").TrimEnd("\"c) & "\"
+        Dim Folder As String = IO.Path.GetFullPath(myPath & "\S_Statements").TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
         Dim Full As String = IO.Path.GetFullPath(FileName)
         ' The directory must equal the folder itself, so a name holding "..\" or a subfolder is
         ' rejected.
         Return Full.StartsWith(Folder, StringComparison.OrdinalIgnoreCase) AndAlso _
-            String.Equals(IO.Path.GetDirectoryName(Full).TrimEnd("\"c) & "\", Folder, StringComparison.OrdinalIgnoreCase)
+            String.Equals(IO.Path.GetDirectoryName(Full).TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, Folder, StringComparison.OrdinalIgnoreCase)
     End Function
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click

@@ -12,11 +12,13 @@ Friend Module Ui
     Public Dialogs As New List(Of String)
     Private Answers As New Queue(Of Action(Of Form))
     Private Busy As New HashSet(Of Form)
+    Private AnswerFailure As Exception
 
     Public Sub Run(ByVal body As Action)
         Dim failure As Exception = Nothing
         Answers.Clear()
         Dialogs.Clear()
+        AnswerFailure = Nothing
         myPath = Path.Combine(Path.GetTempPath(), "SelnoLinTest_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(myPath)
         LogPath = myPath & "\test.log"
@@ -29,6 +31,7 @@ Friend Module Ui
         Dim t As New Thread(Sub()
                                 Dim myTimer As New System.Windows.Forms.Timer With {.Interval = 50}
                                 AddHandler myTimer.Tick, AddressOf Tick
+                                AddHandler Application.ThreadException, Sub(sender, e) If AnswerFailure Is Nothing Then AnswerFailure = e.Exception
                                 myTimer.Start()
                                 Try
                                     body()
@@ -46,6 +49,7 @@ Friend Module Ui
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         t.Join()
+        If AnswerFailure IsNot Nothing Then failure = AnswerFailure
         If failure IsNot Nothing Then Throw New Exception(failure.Message & " (dialogs: " & String.Join(" / ", Dialogs) & ")", failure)
     End Sub
 
@@ -65,6 +69,19 @@ Friend Module Ui
         Return Sub(f As Form)
                    FindAll(Of TextBox)(f).First().Text = Text
                    Press(ButtonText)(f)
+               End Sub
+    End Function
+
+    ''' <summary>Chooses Target in a file or folder dialog, as a user would, and closes it with OK.</summary>
+    Public Function Choose(ByVal Target As String) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim owner As Object = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+                   If TypeOf owner Is FolderBrowserDialog Then
+                       CType(owner, FolderBrowserDialog).SelectedPath = Target
+                   Else
+                       CType(owner, FileDialog).FileName = Target
+                   End If
+                   f.DialogResult = DialogResult.OK
                End Sub
     End Function
 
@@ -113,6 +130,9 @@ Friend Module Ui
         dlg.BeginInvoke(Sub()
                             Try
                                 answer(dlg)
+                            Catch ex As Exception
+                                If AnswerFailure Is Nothing Then AnswerFailure = ex
+                                dlg.DialogResult = DialogResult.Cancel
                             Finally
                                 Busy.Remove(dlg)
                             End Try
