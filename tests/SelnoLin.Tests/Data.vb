@@ -45,6 +45,40 @@ Friend Module Data
         Return item
     End Function
 
+    ''' <summary>
+    ''' Project Elm for the reports: company ACME with a logo, the every-page statement Terms, and
+    ''' rooms Kitchen (a taxed toaster with a note and a picture, an untaxed kettle) and Den (a lamp).
+    ''' </summary>
+    Public Function MakeReportProject(ByVal DepreciationModel As Integer) As clsProperty
+        CreateFolder(myPath & "\C_ACME")
+        File.WriteAllText(myPath & "\C_ACME\CompanyName", "Acme Adjusters")
+        File.WriteAllText(myPath & "\C_ACME\Info", "12 Main Street" & vbCrLf & "Orlando")
+        MakePicture(myPath & "\C_ACME\logo.png", ImageFormat.Png)
+        File.WriteAllText(myPath & "\C_ACME\Image", "logo.png")
+        CreateFolder(myPath & "\S_Statements")
+        File.WriteAllText(myPath & "\S_Statements\^Terms.stx", "I swear this list is true." & vbCrLf & "Signed ______")
+        Dim project As clsProperty = MakeProject("Elm", "Kitchen", "Den")
+        project.CompanyInfo = "ACME"
+        project.OpeningStatement = "Terms"
+        project.IncludePictures = True
+        project.DepreciationModel = DepreciationModel
+        project.Save()
+        Dim toaster As clsItem = AddItem("Elm", 1, "Kitchen", 0, "Toaster", 100, 2)
+        toaster.Notes = "Bought in Paris"
+        toaster.LifeExpectancy = 10
+        toaster.PurchaseDate = CStr(Today.AddDays(-730))
+        toaster.Condition = 7
+        toaster.PictureFile = MakePicture(myPath & "\P_Elm\toaster.jpg", ImageFormat.Jpeg)
+        Dim kettle As clsItem = AddItem("Elm", 1, "Kitchen", 1, "Kettle", 50)
+        kettle.ApplyTax = False
+        Dim kitchen As New clsRoom
+        kitchen.DataPath = myPath & "\P_Elm\R_0001_Kitchen"
+        kitchen.SaveItem(toaster)
+        kitchen.SaveItem(kettle)
+        AddItem("Elm", 2, "Den", 0, "Lamp", 40)
+        Return project
+    End Function
+
     ''' <summary>A picture file; Noisy makes one whose JPEG is well over 50 KB.</summary>
     Public Function MakePicture(ByVal FilePath As String, ByVal Format As ImageFormat, Optional ByVal Noisy As Boolean = False) As String
         Dim size As Integer = If(Noisy, 500, 120)

@@ -1,0 +1,134 @@
+Imports System.Diagnostics
+
+Public Class ReportTests
+
+    ''' <summary>The text of a PDF file, as poppler's pdftotext reads it.</summary>
+    Private Function PdfText(ByVal FilePath As String) As String
+        Dim start As New ProcessStartInfo("pdftotext", "-layout """ & FilePath & """ -")
+        start.UseShellExecute = False
+        start.RedirectStandardOutput = True
+        Using reader As Process = Process.Start(start)
+            Dim text As String = reader.StandardOutput.ReadToEnd()
+            reader.WaitForExit()
+            Return text
+        End Using
+    End Function
+
+    ''' <summary>Opens the report window from the project's Print menu and runs Steps in it.</summary>
+    Private Sub Print(ByVal Main As frmMain, ByVal ParamArray Steps() As Action(Of Form))
+        Ui.Answer(Steps)
+        Main.PrintToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub PdfReportHoldsDetailsRoomsItemsHeaderStatementFooterAndPictures()
+        Ui.Run(Sub()
+                   Data.MakeReportProject(0)
+                   Dim main As frmMain = Data.OpenProject("Elm")
+                   Dim folder As String = Path.Combine(myPath, "reports")
+                   Directory.CreateDirectory(folder)
+                   Print(main, Sub(f As Form)
+                                   Dim report As frmPrintPDF = CType(f, frmPrintPDF)
+                                   report.btnBrowse.PerformClick()
+                                   report.chkIncludePictures.Checked = True
+                                   report.btnPDF.PerformClick()
+                               End Sub, Ui.Choose(folder))
+                   Dim text As String = PdfText(Path.Combine(folder, "Elm.pdf"))
+                   For Each expected As String In {"Pat Doe", "1 Elm Street", "Acme Adjusters", "12 Main Street", "Kitchen", "Den", "Toaster", "Bought in Paris", "Kettle", "Lamp", "I swear this list is true.", "Claim Number : CLM-9", "Estimate written using SelnoLin", "PICTURES", "Item 1 Toaster"}
+                       Assert.Contains(expected, text)
+                   Next
+                   ' The every-page statement stands on each page.
+                   Assert.Equal(text.Split(ChrW(12)).Count(Function(p) p.Contains("Claim Number")), text.Split(ChrW(12)).Count(Function(p) p.Contains("I swear this list is true.")))
+                   Assert.Equal("Y|Y|Y|Y|Y|Y|Y|Y|Y|Y|Y|Y|", SelnoLin.My.Settings.PrintColumns)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PdfReportOptionsColumnsAndAMissingSaveFolder()
+        Ui.Run(Sub()
+                   Data.MakeReportProject(1)
+                   Dim main As frmMain = Data.OpenProject("Elm")
+                   Dim pdf As String = Path.Combine(myPath, "Elm.pdf")
+                   ' No save folder chosen yet: the failure is told and nothing is written.
+                   Print(main, Sub(f As Form)
+                                   CType(f, frmPrintPDF).chkSummaryOnly.Checked = True
+                                   CType(f, frmPrintPDF).btnPDF.PerformClick()
+                               End Sub, Ui.Press("OK"))
+                   Assert.Contains(Ui.Dialogs, Function(d) d.Contains("Failed to create PDF Report"))
+                   ' No column chosen is refused; the column choice is kept for the next report.
+                   mySettings.PDFSave = pdf
+                   Print(main, Sub(f As Form)
+                                   Dim report As frmPrintPDF = CType(f, frmPrintPDF)
+                                   For n As Integer = 0 To report.lstColumns.Items.Count - 1
+                                       report.lstColumns.SetItemChecked(n, False)
+                                   Next
+                                   report.btnPDF.PerformClick()
+                                   report.lstColumns.SetItemChecked(3, True)
+                                   report.chkPicturesOnly.Checked = True
+                                   report.chkGrayScale.Checked = True
+                                   report.btnPDF.PerformClick()
+                               End Sub, Ui.Press("OK"))
+                   Assert.Contains("No columns selected: You need to choose at least one column to be printed on the report", Ui.Dialogs)
+                   Assert.Equal("N|N|N|Y|N|N|N|N|N|N|N|N|", SelnoLin.My.Settings.PrintColumns)
+                   Dim text As String = PdfText(pdf)
+                   Assert.Contains("PICTURES", text)
+                   Assert.Contains("Item 1 Toaster", text)
+                   Assert.DoesNotContain("Kettle", text)
+                   Print(main, Sub(f As Form)
+                                   Assert.False(CType(f, frmPrintPDF).lstColumns.GetItemChecked(0))
+                                   Assert.True(CType(f, frmPrintPDF).lstColumns.GetItemChecked(3))
+                                   CType(f, frmPrintPDF).chkSummaryOnly.Checked = True
+                                   CType(f, frmPrintPDF).btnPDF.PerformClick()
+                               End Sub)
+                   text = PdfText(pdf)
+                   Assert.Contains("Kitchen", text)
+                   Assert.DoesNotContain("Toaster", text)
+               End Sub)
+    End Sub
+
+    ''' <summary>Runs the Excel export from the report window and opens the workbook it saved.</summary>
+    Private Function ExportToExcel(ByVal Main As frmMain, ByVal SummaryOnly As Boolean) As NPOI.XSSF.UserModel.XSSFWorkbook
+        Dim before As Date = Now.AddSeconds(-1)
+        Print(Main, Sub(f As Form)
+                        CType(f, frmPrintPDF).chkSummaryOnly.Checked = SummaryOnly
+                        CType(f, frmPrintPDF).btnExcel.PerformClick()
+                        f.Close()
+                    End Sub)
+        Dim saved As FileInfo = New DirectoryInfo(Path.GetTempPath()).GetFiles("SelnoLin_*.xlsx").Where(Function(x) x.LastWriteTime >= before).OrderBy(Function(x) x.LastWriteTime).Last()
+        Return New NPOI.XSSF.UserModel.XSSFWorkbook(saved.FullName)
+    End Function
+
+    Private Function Cell(ByVal Book As NPOI.XSSF.UserModel.XSSFWorkbook, ByVal Sheet As String, ByVal Row As Integer, ByVal Column As Integer) As NPOI.SS.UserModel.ICell
+        Return Book.GetSheet(Sheet).GetRow(Row - 1).GetCell(Column - 1)
+    End Function
+
+    <Fact>
+    Public Sub ExcelExportHasTheSummaryAndOneSheetPerRoomWithFormulas()
+        Ui.Run(Sub()
+                   Data.MakeReportProject(0)
+                   Dim main As frmMain = Data.OpenProject("Elm")
+                   Dim book As NPOI.XSSF.UserModel.XSSFWorkbook = ExportToExcel(main, False)
+                   Assert.Equal({"Summary", "Kitchen", "Den"}, Enumerable.Range(0, book.NumberOfSheets).Select(Function(n) book.GetSheetName(n)).ToArray())
+                   Assert.Equal("Pat Doe", Cell(book, "Summary", 1, 5).StringCellValue)
+                   Assert.Equal("Claim Number : CLM-9", Cell(book, "Summary", 1, 7).StringCellValue)
+                   Assert.Equal("Kitchen", Cell(book, "Summary", 12, 1).StringCellValue)
+                   Assert.Equal(2.0, Cell(book, "Summary", 12, 2).NumericCellValue)
+                   Assert.Equal(266.0, Cell(book, "Summary", 12, 3).NumericCellValue, 2)
+                   Assert.Equal("C12-D12", Cell(book, "Summary", 12, 5).CellFormula)
+                   Assert.Equal("SUM(C12:C13)", Cell(book, "Summary", 15, 3).CellFormula)
+                   Assert.True(Cell(book, "Summary", 15, 3).CellStyle.GetFont(book).IsBold)
+                   Assert.True(Cell(book, "Summary", 10, 1).CellStyle.GetFont(book).IsItalic)
+                   Assert.Equal("$###,0.00;@", Cell(book, "Summary", 12, 3).CellStyle.GetDataFormatString())
+                   Assert.Equal("Toaster" & vbLf & "Bought in Paris", Cell(book, "Kitchen", 12, 4).StringCellValue.Replace(vbCr, ""))
+                   Assert.Equal("Kettle", Cell(book, "Kitchen", 13, 4).StringCellValue)
+                   Assert.Equal("Life Expectancy", Cell(book, "Kitchen", 10, 7).StringCellValue)
+                   Assert.Equal("(I12*B12)+((I12*B12)*0.08)", Cell(book, "Kitchen", 12, 10).CellFormula)
+                   Assert.Equal("I13*B13", Cell(book, "Kitchen", 13, 10).CellFormula)
+                   Assert.Equal("SUM(L12:L13)", Cell(book, "Kitchen", 15, 12).CellFormula)
+                   book = ExportToExcel(main, True)
+                   Assert.Equal(1, book.NumberOfSheets)
+                   Assert.Equal("Summary", book.GetSheetName(0))
+               End Sub)
+    End Sub
+
+End Class
