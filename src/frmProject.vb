@@ -244,7 +244,8 @@ Public Class frmProject
         For Each thisStatement As clsStatement In colStatements
             If thisStatement.Name = myProperty.OpeningStatement Then myStatement = thisStatement
         Next
-        ' Room items are loaded here because the projects were loaded with Load(False).
+        ' Rooms and their items are loaded here because the projects were loaded with Load(False).
+        myProperty.Load(True)
         For Each myRoom As clsRoom In myProperty.Rooms
             myRoom.LoadItems()
         Next

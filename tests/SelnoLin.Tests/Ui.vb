@@ -13,6 +13,7 @@ Friend Module Ui
     Private Answers As New Queue(Of Action(Of Form))
     Private Busy As New HashSet(Of Form)
     Private AnswerFailure As Exception
+    Private LastAnswered As Form
 
     Public Sub Run(ByVal body As Action)
         Dim failure As Exception = Nothing
@@ -78,10 +79,11 @@ Friend Module Ui
                    Dim owner As Object = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
                    If TypeOf owner Is FolderBrowserDialog Then
                        CType(owner, FolderBrowserDialog).SelectedPath = Target
+                       f.DialogResult = DialogResult.OK
                    Else
-                       CType(owner, FileDialog).FileName = Target
+                       CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(owner), ComboBox).Text = Target
+                       FindAll(Of Button)(f).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                    End If
-                   f.DialogResult = DialogResult.OK
                End Sub
     End Function
 
@@ -118,8 +120,10 @@ Friend Module Ui
     End Function
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        Dim dlg As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None)
-        If dlg Is Nothing OrElse Busy.Contains(dlg) Then Exit Sub
+        Dim dlg As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        ' A dialog just answered may still be closing; one shown again (a file dialog) is new.
+        If dlg Is Nothing OrElse Busy.Contains(dlg) OrElse (dlg Is LastAnswered AndAlso dlg.DialogResult <> DialogResult.None) Then Exit Sub
+        LastAnswered = dlg
         Dim message As FieldInfo = dlg.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim text As String = dlg.Text & ": " & If(message IsNot Nothing, CStr(message.GetValue(dlg)), String.Join(" ", FindAll(Of Label)(dlg).Select(Function(l) l.Text)))
         Dialogs.Add(text)

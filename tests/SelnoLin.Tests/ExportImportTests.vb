@@ -1,0 +1,176 @@
+Public Class ExportImportTests
+
+    ''' <summary>Exports the highlighted project from the project list to File.</summary>
+    Private Sub ExportProject(ByVal List As frmProject, ByVal Project As String, ByVal File As String, ByVal WithPictures As Boolean)
+        List.lvwProjects.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = Project).Selected = True
+        Ui.Answer(Sub(f As Form)
+                      Dim export As frmExport = CType(f, frmExport)
+                      export.chkIncludePictures.Checked = WithPictures
+                      export.btnBrowse.PerformClick()
+                      export.btnBackUp.PerformClick()
+                      export.Close()
+                  End Sub, Ui.Choose(File), Ui.Press("OK"))
+        List.ExportThisProjectToolStripMenuItem.PerformClick()
+    End Sub
+
+    ''' <summary>Imports File from the project list into the project named Project.</summary>
+    Private Sub ImportProject(ByVal List As frmProject, ByVal File As String, ByVal Project As String, ByVal ParamArray Answers() As Action(Of Form))
+        Ui.Answer(Sub(f As Form)
+                      Dim import As frmImport = CType(f, frmImport)
+                      import.btnFolder.PerformClick()
+                      If Project IsNot Nothing Then import.cboProject.Text = Project
+                      import.btnRestore.PerformClick()
+                      import.Close()
+                  End Sub, Ui.Choose(File))
+        Ui.Answer(Answers)
+        List.ImportAProjectToolStripMenuItem.PerformClick()
+    End Sub
+
+    Private Function LoadProject(ByVal Name As String) As clsProperty
+        Dim project As New clsProperty
+        project.PropertyName = Name
+        project.DataPath = myPath & "\P_" & Name
+        project.Load(True)
+        For Each room As clsRoom In project.Rooms
+            room.LoadItems()
+        Next
+        Return project
+    End Function
+
+    <Fact>
+    Public Sub ProjectXmlExportImportsUnderANewNameAndOverAnExistingOne()
+        Ui.Run(Sub()
+                   Data.MakeReportProject(1)
+                   File.Move(myPath & "\S_Statements\^Terms.stx", myPath & "\S_Statements\Terms.stx")
+                   Ui.Start()
+                   Dim list As frmProject = Ui.OpenForm(Of frmProject)()
+                   Dim xml As String = Path.Combine(myPath, "Elm_backup.xml")
+                   ExportProject(list, "Elm", xml, False)
+                   Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Successful: Export Completed"))
+                   Directory.Delete(myPath & "\C_ACME", True)
+                   ImportProject(list, xml, "Copy", Ui.Press("OK"))
+                   Assert.Contains("Successful: Import Completed", Ui.Dialogs)
+                   Dim copy As clsProperty = LoadProject("Copy")
+                   Assert.Equal("32801", copy.ZIP)
+                   Assert.Equal("Pat Doe", copy.PolicyHolder)
+                   Assert.Equal("ACME", copy.CompanyInfo)
+                   Assert.Equal(1, copy.DepreciationModel)
+                   Assert.Equal("Acme Adjusters", File.ReadAllText(myPath & "\C_ACME\CompanyName"))
+                   Assert.Equal({"Kitchen", "Den"}, copy.Rooms.Cast(Of clsRoom)().Select(Function(r) r.RoomName).ToArray())
+                   Dim toaster As clsItem = copy.Rooms(1).colItems(1)
+                   Assert.Equal("Toaster", toaster.Description)
+                   Assert.Equal("Bought in Paris", toaster.Notes)
+                   Assert.Equal(2, toaster.Qty)
+                   Assert.False(CType(copy.Rooms(1).colItems(2), clsItem).ApplyTax)
+                   Ui.WaitFor(Function() list.lvwProjects.Items.Count = 2, "the imported project in the list")
+                   ' Over an existing project only after the overwrite question.
+                   File.WriteAllText(myPath & "\P_Elm\NAME", "Someone Else")
+                   ImportProject(list, xml, "Elm", Ui.Press("No"))
+                   Assert.Equal("Someone Else", File.ReadAllText(myPath & "\P_Elm\NAME"))
+                   ImportProject(list, xml, "Elm", Ui.Press("Yes"), Ui.Press("OK"))
+                   Assert.Equal("Pat Doe", File.ReadAllText(myPath & "\P_Elm\NAME"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectZipExportBringsThePicturesBack()
+        Ui.Run(Sub()
+                   Data.MakeReportProject(0)
+                   Ui.Start()
+                   Dim list As frmProject = Ui.OpenForm(Of frmProject)()
+                   Dim zip As String = Path.Combine(myPath, "Elm_12.15.26.zip")
+                   ExportProject(list, "Elm", zip, True)
+                   DeleteFolder(myPath & "\P_Elm")
+                   ImportProject(list, zip, Nothing, Ui.Press("OK"))
+                   Assert.Contains("Successful: Import Completed", Ui.Dialogs)
+                   Assert.True(File.Exists(myPath & "\P_Elm\toaster.jpg"))
+                   Assert.Equal("Lamp", CType(LoadProject("Elm").Rooms(2).colItems(1), clsItem).Description)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImportRefusesAWrongFileAndAMissingNameOrFile()
+        Ui.Run(Sub()
+                   Data.MakeProject("Elm")
+                   Dim wrong As String = Path.Combine(myPath, "wrong.xml")
+                   File.WriteAllText(wrong, "<Other><Project>x</Project></Other>")
+                   Dim wrongZip As String = Path.Combine(myPath, "Oak_12.15.26.zip")
+                   CreateZIP(wrongZip, myPath & "\C_None")
+                   Ui.Start()
+                   Dim list As frmProject = Ui.OpenForm(Of frmProject)()
+                   ImportProject(list, wrong, "New", Ui.Press("OK"), Ui.Press("OK"))
+                   Assert.Contains("Import Project: The file is not a valid SelnoLin Project Export", Ui.Dialogs)
+                   Dim refused As Integer = Ui.Dialogs.Count
+                   ImportProject(list, wrongZip, "Oak", Ui.Press("OK"))
+                   Assert.Contains("Import Project: The file is not a valid SelnoLin Project Export", Ui.Dialogs.Skip(refused))
+                   Assert.False(Directory.Exists(myPath & "\P_Oak"))
+                   Ui.Answer(Sub(f As Form)
+                                 Dim import As frmImport = CType(f, frmImport)
+                                 import.btnRestore.PerformClick()
+                                 import.cboProject.Text = "Elm"
+                                 import.btnRestore.PerformClick()
+                                 import.Close()
+                             End Sub, Ui.Press("OK"), Ui.Press("OK"))
+                   list.ImportAProjectToolStripMenuItem.PerformClick()
+                   Assert.Contains("Import Project: You need to specify a Project name to import to", Ui.Dialogs)
+                   Assert.Contains("Import Project: You need to choose an import file", Ui.Dialogs)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StatementsExportAndImportBackAndRefuseAWrongFile()
+        Ui.Run(Sub()
+                   ' The Florida statement is written at the first start and loaded with its flag at the next.
+                   BuildOpeningStatementCollection()
+                   BuildOpeningStatementCollection()
+                   Dim xml As String = Path.Combine(myPath, "statements.xml")
+                   Dim statements As New frmStatements
+                   Ui.Answer(Sub(f As Form)
+                                 CType(f, frmStatements).btnExport.PerformClick()
+                                 File.Delete(myPath & "\S_Statements\^Florida Fraud Statement.stx")
+                                 BuildOpeningStatementCollection()
+                                 File.Delete(myPath & "\S_Statements\^Florida Fraud Statement.stx")
+                                 CType(f, frmStatements).btnImport.PerformClick()
+                                 CType(f, frmStatements).btnImport.PerformClick()
+                                 f.Close()
+                             End Sub, Ui.Choose(xml), Ui.Press("OK"), Ui.Choose(xml), Ui.Press("OK"), Ui.Choose(Path.Combine(myPath, "SETTINGS.xml")), Ui.Press("OK"))
+                   File.WriteAllText(Path.Combine(myPath, "SETTINGS.xml"), "<Other/>")
+                   statements.ShowDialog()
+                   Assert.Contains("Import complete: Your Statements have been imported", Ui.Dialogs)
+                   Assert.Contains("Pursuant to s. 817.234", File.ReadAllText(myPath & "\S_Statements\Florida Fraud Statement.stx"))
+                   Assert.Contains("Import Statements: The file is not a valid SelnoLin Statements Export", Ui.Dialogs)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ActionCodesExportAndImportKeepingOrReplacingTheList()
+        Ui.Run(Sub()
+                   LoadActions()
+                   AddStandardActions()
+                   Dim xml As String = Path.Combine(myPath, "actions.xml")
+                   Dim wrong As String = Path.Combine(myPath, "wrong.xml")
+                   File.WriteAllText(wrong, "<Other/>")
+                   Dim actions As New frmAction
+                   Ui.Answer(Sub(f As Form)
+                                 Dim form As frmAction = CType(f, frmAction)
+                                 form.btnExport.PerformClick()
+                                 AddAction("ZZ", "Extra", False)
+                                 LoadActions()
+                                 form.btnImport.PerformClick()
+                                 Assert.True(File.Exists(myPath & "\A_Actions\ZZ"))
+                                 form.btnImport.PerformClick()
+                                 Assert.False(File.Exists(myPath & "\A_Actions\ZZ"))
+                                 form.btnImport.PerformClick()
+                                 f.Close()
+                             End Sub, Ui.Choose(xml), Ui.Press("OK"),
+                             Ui.Choose(xml), Ui.Press("Yes"), Ui.Press("OK"),
+                             Ui.Choose(xml), Ui.Press("No"), Ui.Press("OK"), Ui.Press("OK"),
+                             Ui.Choose(wrong), Ui.Press("Yes"), Ui.Press("OK"))
+                   actions.ShowDialog()
+                   Assert.Equal(13, colActions.Count)
+                   Assert.Equal("Replace", File.ReadAllText(myPath & "\A_Actions\Rep").Split("|"c)(0))
+                   Assert.Contains("Import Action Codes: The file is not a valid SelnoLin Action Codes Export", Ui.Dialogs)
+               End Sub)
+    End Sub
+
+End Class
