@@ -65,7 +65,7 @@ Public Class frmAddPictureToItem
                             mypicture.Image = Image.FromStream(fsThumbnail)
                             fsThumbnail.Close()
                             fsThumbnail = Nothing
-                            mypicture.Tag = fi.FullName
+                            mypicture.Tag = myImage.Path
                             AddHandler mypicture.Click, AddressOf SelectImage
                             AddHandler mypicture.MouseEnter, AddressOf ShowZoom
                             AddHandler mypicture.mouseleave, AddressOf HideZoom
