@@ -161,7 +161,7 @@ Public Class frmMain
 
     Private Sub picLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picLogo.Click
 
-        System.Diagnostics.Process.Start("www.vendor.example")
+        OpenLink("www.vendor.example")
 
     End Sub
 

@@ -205,15 +205,15 @@ Public Class frmProject
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start("mailto:info@adjusterapps.example")
+        OpenLink("mailto:info@adjusterapps.example")
     End Sub
 
     Private Sub lnkVideo_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkVideo.LinkClicked
-        System.Diagnostics.Process.Start("http://www.screencast.com/t/EXAMPLE")
+        OpenLink("http://www.screencast.com/t/EXAMPLE")
     End Sub
 
     Private Sub picPayPalDonate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picPayPalDonate.Click
-        System.Diagnostics.Process.Start("http://www.adjusterapps.example/donate.php")
+        OpenLink("http://www.adjusterapps.example/donate.php")
     End Sub
 
     Private Sub btnCompanyInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCompanyInfo.Click
@@ -263,7 +263,7 @@ Public Class frmProject
     End Sub
 
     Private Sub picLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picLogo.Click
-        System.Diagnostics.Process.Start("www.adjusterapps.example")
+        OpenLink("www.adjusterapps.example")
     End Sub
 
     Private Sub picLogo_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles picLogo.MouseEnter

@@ -162,6 +162,18 @@ Module modMain
 
     End Function
 
+    ''' <summary>
+    ''' Opens a web or mail link, or a file, with the system's handler. Mono's shell execute does not
+    ''' reach xdg-open on Linux, so there it is called directly.
+    ''' </summary>
+    Public Sub OpenLink(ByVal Link As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", """" & Link & """")
+        Else
+            System.Diagnostics.Process.Start(Link)
+        End If
+    End Sub
+
     Public Sub WriteLog(ByVal LogEntry As String)
 
         'Writes entries to SelnoLin's log
@@ -505,8 +517,10 @@ Module modMain
             colActions.Clear()
 
             ' Every file in A_Actions is treated as an action, and its file name is the action
-            ' code.
-            For Each myFileInfo As System.IO.FileInfo In myFolder.GetFiles()
+            ' code. Sorted by name, as Windows lists them, so frmAction's sorted list stays in step.
+            Dim myFiles() As System.IO.FileInfo = myFolder.GetFiles()
+            Array.Sort(myFiles, Function(a, b) String.Compare(a.Name, b.Name, StringComparison.OrdinalIgnoreCase))
+            For Each myFileInfo As System.IO.FileInfo In myFiles
                 Dim myAction As New clsAction
                 myAction.ActionCode = myFileInfo.Name
                 myAction.DataPath = myPath & "\A_Actions"

@@ -24,7 +24,7 @@ Public Class ExcelApplication
                     myBook.Book.Write(myStream)
                 End Using
                 Try
-                    Process.Start(myFile)
+                    OpenLink(myFile)
                 Catch ex As Exception
                 End Try
             Next
