@@ -556,8 +556,8 @@ Public Class frmMain
             End If
 
             ' Tag 0 marks a room for the second pass of ReSequenceRooms, which numbers it by its
-            ' place in the tree.
-            aNode.Tag = 0
+            ' place in the tree. The dragged room keeps the number it was given.
+            If aNode IsNot node_to_move Then aNode.Tag = 0
 
             i += 1
 

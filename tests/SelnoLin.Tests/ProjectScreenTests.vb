@@ -1,7 +1,7 @@
 Public Class ProjectScreenTests
 
     <Fact>
-    Public Sub DetailsAreEditedAndRoomsAddedAndDeleted()
+    Public Sub DetailsAreEditedAndRoomsAddedDeletedAndReordered()
         Ui.Run(Sub()
                    Data.MakeProject("Elm", "Kitchen", "Den", "Hall")
                    Data.AddItem("Elm", 1, "Kitchen", 0, "Toaster", 100, 2)
@@ -33,6 +33,14 @@ Public Class ProjectScreenTests
                    Assert.True(Directory.Exists(myPath & "\P_Elm\R_0002_Den"))
                    main.DeleteThisRoomAndAllItsItemsToolStripMenuItem.PerformClick()
                    Assert.False(Directory.Exists(myPath & "\P_Elm\R_0002_Den"))
+                   ' Dragging Attic onto Kitchen puts it first and numbers the others after it.
+                   Dim attic As TreeNode = main.tvwProperty.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Attic")
+                   Dim dragged As New DataObject("System.Windows.Forms.TreeNode", attic)
+                   Data.Raise(main.tvwProperty, "OnDragEnter", New DragEventArgs(dragged, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+                   main.tvwProperty.SelectedNode = main.tvwProperty.Nodes(0).Nodes(0)
+                   Data.Raise(main.tvwProperty, "OnDragDrop", New DragEventArgs(dragged, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+                   Assert.Equal({"Attic", "Kitchen", "Hall"}, main.tvwProperty.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
+                   Assert.Equal({"R_0001_Attic", "R_0002_Kitchen", "R_0003_Hall"}, New DirectoryInfo(myPath & "\P_Elm").GetDirectories().Select(Function(d) d.Name).OrderBy(Function(n) n).ToArray())
                End Sub)
     End Sub
 
