@@ -24,7 +24,6 @@ Public Class frmAddProject
             Dim NewProject As New clsProperty
             NewProject.PropertyName = NewName
             NewProject.DataPath = myPath & "\P_" & NewName
-            NewProject.DepreciationModel = mySettings.DepreciationModel
             NewProject.Overhead = mySettings.DefaultOverhead
             NewProject.Profit = mySettings.DefaultProfit
             NewProject.CumulativeOP = mySettings.CumulativeOP
