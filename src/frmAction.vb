@@ -27,7 +27,7 @@ Public Class frmAction
 
     ''' <summary>
     ''' Row layout is Code, Description, Default marker, then sales tax as "Yes"/"No". The edit
-    ''' handler reads the sales tax text back from SubItems(3).
+    ''' handler reads the Default marker back from SubItems(2).
     ''' </summary>
     Private Sub DisplayActions()
         Dim iLin As Integer = 0
@@ -110,8 +110,7 @@ Public Class frmAction
             End If
         Next
         Dim siDescription As String = InputBox("Enter Description for this new code", "Adding code " + siCode)
-        ' The third argument is the sales tax flag, as in the edit handler, so new codes start
-        ' without sales tax.
+        ' The third argument is the default flag, so new codes do not start as the default.
         modMain.AddAction(siCode, siDescription, False)
         LoadActions()
         DisplayActions()
@@ -152,11 +151,10 @@ Public Class frmAction
                 Dim siDescription As String = InputBox("Enter Description for this code", "Editing code " + lstAction.SelectedItems(0).Text)
                 ' An empty description, including Cancel, leaves the code unchanged.
                 If Len(siDescription) > 0 Then
-                    Dim bSalestax As Boolean = False
-                    ' Carries over the current sales tax flag shown in the row. It is true only
-                    ' for the exact text "Yes".
-                    If lstAction.SelectedItems(0).SubItems(3).Text = "Yes" Then bSalestax = True
-                    modMain.AddAction(lstAction.SelectedItems(0).Text, siDescription, bSalestax)
+                    Dim bDefault As Boolean = False
+                    ' Carries over the current default flag shown in the row.
+                    If lstAction.SelectedItems(0).SubItems(2).Text = "Default" Then bDefault = True
+                    modMain.AddAction(lstAction.SelectedItems(0).Text, siDescription, bDefault)
                     LoadActions()
                     DisplayActions()
                 End If

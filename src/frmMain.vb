@@ -646,6 +646,9 @@ Public Class frmMain
 
         Try
             myProperty.Load(True)
+            ' The grid goes on showing this room, so myRoom takes it as reloaded, with its new name
+            ' and folder.
+            myRoom = myProperty.Rooms(CStr(myRoom.Index))
             BuildTreeView()
         Catch
 
@@ -724,6 +727,14 @@ Public Class frmMain
 
         ' Skips edits while DisplayItems or ReDisplayItem are filling the grid.
         If bDisplayingItems Then
+            Exit Sub
+        End If
+
+        ' Mono's grid reads the cells of its new row as empty until the edit has ended and the row
+        ' has become an item row, so the first value typed there is handled once that is done. The
+        ' second call comes from the form, not the grid.
+        If gvItems.Rows(e.RowIndex).IsNewRow And sender Is gvItems Then
+            Me.BeginInvoke(New DataGridViewCellEventHandler(AddressOf gvItems_CellEndEdit), Me, e)
             Exit Sub
         End If
 
@@ -870,8 +881,10 @@ Public Class frmMain
 
             Case "Price"
 
+                ' A non-numeric price is blanked and counts as no price.
                 If Not IsNumeric(zz) Then
                     gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = ""
+                    zz = 0
                 End If
 
                 ' The price is kept as the two-decimal text written back to the cell, for example
@@ -1390,6 +1403,9 @@ Public Class frmMain
 
         myProperty.Load(True)
         BuildTreeView()
+
+        ' The drop has ended the drag, so the selection below fills the grid with the moved room.
+        bDragDrop = False
 
         For Each parentNode As TreeNode In tvwProperty.Nodes
 

@@ -41,6 +41,18 @@ Public Class ProjectScreenTests
                    Data.Raise(main.tvwProperty, "OnDragDrop", New DragEventArgs(dragged, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
                    Assert.Equal({"Attic", "Kitchen", "Hall"}, main.tvwProperty.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
                    Assert.Equal({"R_0001_Attic", "R_0002_Kitchen", "R_0003_Hall"}, New DirectoryInfo(myPath & "\P_Elm").GetDirectories().Select(Function(d) d.Name).OrderBy(Function(n) n).ToArray())
+                   ' After the drop the grid shows the moved room, and its edits go to its new folder.
+                   Data.EditCell(main, 0, "Desc", "Chest")
+                   Assert.Contains("|Chest|", File.ReadAllText(myPath & "\P_Elm\R_0001_Attic\I_0000"))
+                   ' After a rename the grid's edits go to the renamed folder.
+                   Data.SelectRoom(main, "Kitchen")
+                   Ui.Answer(Sub(f As Form)
+                                 CType(f, frmRoom).txtRoomName.Text = "Galley"
+                                 CType(f, frmRoom).btnOK.PerformClick()
+                             End Sub)
+                   main.RenameThisRoomToolStripMenuItem.PerformClick()
+                   Data.EditCell(main, 0, "Desc", "Bread toaster")
+                   Assert.Contains("|Bread toaster|", File.ReadAllText(myPath & "\P_Elm\R_0002_Galley\I_0000"))
                End Sub)
     End Sub
 
@@ -50,11 +62,16 @@ Public Class ProjectScreenTests
                    Data.MakeProject("Elm", "Kitchen")
                    Dim main As frmMain = Data.OpenProject("Elm")
                    Data.SelectRoom(main, "Kitchen")
-                   Data.EditCell(main, 0, "Qty", "two")
-                   Assert.Equal("Rep", main.gvItems.Rows(0).Cells("Act").Value)
-                   Assert.Equal(1, CInt(main.gvItems.Rows(0).Cells("Qty").Value))
+                   ' The first value typed into the new row makes the item with it.
                    Data.EditCell(main, 0, "Desc", "Sofa")
+                   Assert.StartsWith("1|Sofa|", File.ReadAllText(myPath & "\P_Elm\R_0001_Kitchen\I_0000"))
+                   Assert.Equal("Rep", main.gvItems.Rows(0).Cells("Act").Value)
+                   Data.EditCell(main, 0, "Qty", "two")
+                   Assert.Equal(1, CInt(main.gvItems.Rows(0).Cells("Qty").Value))
                    Data.EditCell(main, 0, "Qty", "2")
+                   Data.EditCell(main, 0, "Price", "100")
+                   Data.EditCell(main, 0, "Price", "abc")
+                   Assert.Equal("0", File.ReadAllText(myPath & "\P_Elm\R_0001_Kitchen\I_0000").Split("|"c)(7))
                    Data.EditCell(main, 0, "Price", "100")
                    Data.EditCell(main, 0, "Life", "ten")
                    Assert.Equal(0, CInt(main.gvItems.Rows(0).Cells("Life").Value))
@@ -126,9 +143,10 @@ Public Class ProjectScreenTests
                                  form.btnAdd.PerformClick()
                                  form.btnAdd.PerformClick()
                                  pick("MOV", form).Selected = True
-                                 form.btnEdit.PerformClick()
-                                 pick("MOV", form).Selected = True
                                  form.btnDefault.PerformClick()
+                                 ' Editing the default code's description keeps it the default.
+                                 pick("MOV", form).Selected = True
+                                 form.btnEdit.PerformClick()
                                  pick("MOV", form).Selected = True
                                  form.btnSelect.PerformClick()
                              End Sub, Ui.Type("CLN"), Ui.Press("OK"), Ui.Type("MOV"), Ui.Type("Move"), Ui.Type("Move out"))
