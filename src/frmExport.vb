@@ -173,11 +173,14 @@ Public Class frmExport
             oxw.WriteStartElement("OpeningStatement")
             oxw.WriteString(myProperty.OpeningStatement)
             ' StatementText stays empty when the statement is Nothing, empty or "None"; otherwise
-            ' its text is read from S_Statements\<name>.stx under myPath.
+            ' its text is read from S_Statements\<name>.stx under myPath, or from ^<name>.stx for a
+            ' statement printed on every page, as frmPrintPDF reads it.
             oxw.WriteStartElement("StatementText")
             If Not IsNothing(myProperty.OpeningStatement) Then
                 If myProperty.OpeningStatement.Length > 0 And myProperty.OpeningStatement <> "None" Then
-                    myStream = New StreamReader(myPath & "\S_Statements\" & myProperty.OpeningStatement & ".stx")
+                    Dim sFilename As String = myPath & "\S_Statements\" & myProperty.OpeningStatement & ".stx"
+                    If myStatement IsNot Nothing AndAlso myStatement.AllPages Then sFilename = myPath & "\S_Statements\^" & myProperty.OpeningStatement & ".stx"
+                    myStream = New StreamReader(sFilename)
                     precon = myStream.ReadToEnd
                     oxw.WriteString(precon)
                 End If

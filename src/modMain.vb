@@ -168,6 +168,8 @@ Module modMain
     ''' </summary>
     Public Sub OpenLink(ByVal Link As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
+            ' Windows' shell opens a bare www. address as a web page; xdg-open takes it for a file.
+            If LCase(Link).StartsWith("www.") Then Link = "http://" & Link
             System.Diagnostics.Process.Start("xdg-open", """" & Link & """")
         Else
             System.Diagnostics.Process.Start(Link)
@@ -492,6 +494,8 @@ Module modMain
             If isFloridaIncluded = False Then
                 Dim myStatement As New clsStatement
                 myStatement.Name = "Florida Fraud Statement"
+                ' Its file below is written with the "^" prefix, so it prints on every page.
+                myStatement.AllPages = True
                 colStatements.Add(myStatement)
 
                 Dim mySTX As String = ChrW(34) & "Pursuant to s. 817.234, Florida Statutes, any person who, with the intent to injure, defraud, or deceive any insurer or insured, prepares, presents, or causes to be presented a proof of loss or estimate of cost or repair of damaged property in support of a claim under an insurance policy knowing that the proof of loss or estimate of claim or repairs contains any false, incomplete, or misleading information concerning any fact or thing material to the claim commits a felony of the third degree, punishable as provided in s. 775.082, s. 775.083, or s. 775.084, Florida Statutes." & ChrW(34) & ChrW(13) & ChrW(10) & ChrW(13) & ChrW(10) & ChrW(13) & ChrW(10) & "               _________________________          _________________________          ____/____/____" & ChrW(13) & ChrW(10) & "               Policyholder Printed Name          Policyholder Signature                  Date"

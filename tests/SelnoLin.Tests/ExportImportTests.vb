@@ -40,8 +40,8 @@ Public Class ExportImportTests
     <Fact>
     Public Sub ProjectXmlExportImportsUnderANewNameAndOverAnExistingOne()
         Ui.Run(Sub()
+                   ' Its statement Terms is printed on every page, so it is stored as ^Terms.stx.
                    Data.MakeReportProject(1)
-                   File.Move(myPath & "\S_Statements\^Terms.stx", myPath & "\S_Statements\Terms.stx")
                    Ui.Start()
                    Dim list As frmProject = Ui.OpenForm(Of frmProject)()
                    Dim xml As String = Path.Combine(myPath, "Elm_backup.xml")
@@ -56,6 +56,7 @@ Public Class ExportImportTests
                    Assert.Equal("ACME", copy.CompanyInfo)
                    Assert.Equal(1, copy.DepreciationModel)
                    Assert.Equal("Acme Adjusters", File.ReadAllText(myPath & "\C_ACME\CompanyName"))
+                   Assert.Contains("I swear this list is true.", File.ReadAllText(myPath & "\S_Statements\Terms.stx"))
                    Assert.Equal({"Kitchen", "Den"}, copy.Rooms.Cast(Of clsRoom)().Select(Function(r) r.RoomName).ToArray())
                    Dim toaster As clsItem = copy.Rooms(1).colItems(1)
                    Assert.Equal("Toaster", toaster.Description)

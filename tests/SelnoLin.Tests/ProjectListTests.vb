@@ -50,14 +50,23 @@ Public Class ProjectListTests
     End Sub
 
     <Fact>
-    Public Sub LinksOpenWithoutAnError()
+    Public Sub LinksOpenAndTheLogoOpensItsWebAddress()
         Ui.Run(Sub()
+                   ' xdg-open hands web addresses to $BROWSER, here a script that records them.
+                   Dim browser As String = Path.Combine(myPath, "browser.sh")
+                   Dim opened As String = Path.Combine(myPath, "opened.txt")
+                   File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
+                   System.Diagnostics.Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+                   Environment.SetEnvironmentVariable("BROWSER", browser)
                    Ui.Start()
                    Dim list As frmProject = Ui.OpenForm(Of frmProject)()
                    Data.Raise(list.LinkLabel1, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(list.LinkLabel1.Links(0)))
                    Data.Raise(list.lnkVideo, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(list.lnkVideo.Links(0)))
                    Data.Raise(list.picPayPalDonate, "OnClick", EventArgs.Empty)
                    Data.Raise(list.picLogo, "OnClick", EventArgs.Empty)
+                   ' The donate link starts with the same address, so the whole line is looked for.
+                   Ui.WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllText(opened).Contains("http://www.adjusterapps.example" & vbLf), "the logo's web address")
+                   Environment.SetEnvironmentVariable("BROWSER", Nothing)
                End Sub)
     End Sub
 

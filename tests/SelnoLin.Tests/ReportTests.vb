@@ -86,6 +86,31 @@ Public Class ReportTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub FloridaStatementMadeAtTheFirstStartIsExportedAndPrintedInThatRun()
+        Ui.Run(Sub()
+                   Dim project As clsProperty = Data.MakeProject("Elm", "Kitchen")
+                   project.OpeningStatement = "Florida Fraud Statement"
+                   project.Save()
+                   Data.AddItem("Elm", 1, "Kitchen", 0, "Toaster", 40)
+                   Dim main As frmMain = Data.OpenProject("Elm")
+                   Dim xml As String = Path.Combine(myPath, "Elm.xml")
+                   Ui.Answer(Sub(f As Form)
+                                 CType(f, frmExport).btnBrowse.PerformClick()
+                                 CType(f, frmExport).btnBackUp.PerformClick()
+                                 f.Close()
+                             End Sub, Ui.Choose(xml), Ui.Press("OK"))
+                   main.DataBackupToolStripMenuItem.PerformClick()
+                   Dim exported As String = File.ReadAllText(xml)
+                   Assert.Contains("Pursuant to s. 817.234", exported)
+                   Assert.Contains("<RoomName>Kitchen<Item>0", exported)
+                   Dim pdf As String = Path.Combine(myPath, "Elm.pdf")
+                   mySettings.PDFSave = pdf
+                   Print(main, Sub(f As Form) CType(f, frmPrintPDF).btnPDF.PerformClick())
+                   Assert.Contains("Pursuant to s. 817.234", PdfText(pdf))
+               End Sub)
+    End Sub
+
     ''' <summary>Runs the Excel export from the report window and opens the workbook it saved.</summary>
     Private Function ExportToExcel(ByVal Main As frmMain, ByVal SummaryOnly As Boolean) As NPOI.XSSF.UserModel.XSSFWorkbook
         Dim before As Date = Now.AddSeconds(-1)
