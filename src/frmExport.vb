@@ -182,6 +182,7 @@ Public Class frmExport
                     If myStatement IsNot Nothing AndAlso myStatement.AllPages Then sFilename = myPath & "\S_Statements\^" & myProperty.OpeningStatement & ".stx"
                     myStream = New StreamReader(sFilename)
                     precon = myStream.ReadToEnd
+                    myStream.Close()
                     oxw.WriteString(precon)
                 End If
             End If

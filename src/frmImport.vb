@@ -338,6 +338,8 @@ Public Class frmImport
                                     'Create the Statement
 
                                     Dim strStatementPath As String = myPath & "\S_Statements\" & objProperty.OpeningStatement & ".stx"
+                                    ' A statement already printed on all pages keeps its ^ file.
+                                    If FileExists(myPath & "\S_Statements\^" & objProperty.OpeningStatement & ".stx") Then strStatementPath = myPath & "\S_Statements\^" & objProperty.OpeningStatement & ".stx"
 
                                     If Not IsInsideFolder(myPath & "\S_Statements\", strStatementPath) Then
                                         Throw New IOException("Invalid statement name: " & objProperty.OpeningStatement)

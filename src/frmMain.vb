@@ -169,6 +169,7 @@ Public Class frmMain
 
         Dim f As New frmProperty
         f.ShowDialog()
+        f.Dispose()
 
         BuildTreeView()
         SizeControls()
@@ -643,6 +644,7 @@ Public Class frmMain
 
         Dim f As New frmRoom
         f.ShowDialog()
+        f.Dispose()
 
         Try
             myProperty.Load(True)
@@ -1451,6 +1453,7 @@ Public Class frmMain
 
         Dim myExport As New frmExport()
         myExport.ShowDialog()
+        myExport.Dispose()
 
     End Sub
 
@@ -1458,6 +1461,7 @@ Public Class frmMain
 
         Dim myImport As New frmImport()
         myImport.ShowDialog()
+        myImport.Dispose()
 
         BuildTreeView()
 

@@ -252,11 +252,13 @@ Public Class frmProject
 
         Dim frm As New frmExport
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub ImportAProjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportAProjectToolStripMenuItem.Click
         Dim frm As New frmImport()
         frm.ShowDialog()
+        frm.Dispose()
         ' Reloaded whatever the dialog result, so any imported folder appears.
         LoadProjects()
         DisplayProjects()

@@ -48,6 +48,7 @@ Public Class ExportImportTests
                    ExportProject(list, "Elm", xml, False)
                    Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Successful: Export Completed"))
                    Directory.Delete(myPath & "\C_ACME", True)
+                   File.WriteAllText(myPath & "\S_Statements\^Terms.stx", "Changed since")
                    ImportProject(list, xml, "Copy", Ui.Press("OK"))
                    Assert.Contains("Successful: Import Completed", Ui.Dialogs)
                    Dim copy As clsProperty = LoadProject("Copy")
@@ -56,7 +57,9 @@ Public Class ExportImportTests
                    Assert.Equal("ACME", copy.CompanyInfo)
                    Assert.Equal(1, copy.DepreciationModel)
                    Assert.Equal("Acme Adjusters", File.ReadAllText(myPath & "\C_ACME\CompanyName"))
-                   Assert.Contains("I swear this list is true.", File.ReadAllText(myPath & "\S_Statements\Terms.stx"))
+                   ' The statement stays one, printed on all pages.
+                   Assert.Contains("I swear this list is true.", File.ReadAllText(myPath & "\S_Statements\^Terms.stx"))
+                   Assert.False(File.Exists(myPath & "\S_Statements\Terms.stx"))
                    Assert.Equal({"Kitchen", "Den"}, copy.Rooms.Cast(Of clsRoom)().Select(Function(r) r.RoomName).ToArray())
                    Dim toaster As clsItem = copy.Rooms(1).colItems(1)
                    Assert.Equal("Toaster", toaster.Description)
