@@ -28,12 +28,13 @@ Public Class clsAction
         End Try
 
         Dim Data As String
-        ' Booleans concatenate as True/False, which CBool reads back, e.g. "Wash|True|" gives
-        ' description Wash, default True.
-        Data = ActionDescription & "|" & ActionDefault & "|"
+        ' Booleans concatenate as True/False, which CBool reads back, e.g. "Wash|True|False|" gives
+        ' description Wash, default True, no sales tax.
+        Data = ActionDescription & "|" & ActionDefault & "|" & SalesTax & "|"
         Try
             System.IO.File.WriteAllText(DataPath & "\" & ActionCode, Data)
         Catch ex As Exception
+            MsgBox("Action Code " & ActionCode & " could not be saved with error " & ex.Message, MsgBoxStyle.Critical, "Save Action Code")
         End Try
     End Sub
 

@@ -136,6 +136,7 @@ Public Class clsRoom
                 ' Index is padded to four digits, so 7 gives I_0007.
                 File.WriteAllText(DataPath & "\I_" & Format(.Index, "0000"), sData)
             Catch ex As Exception
+                MsgBox("Item " & .Description & " could not be saved with error " & ex.Message, MsgBoxStyle.Critical, "Save Item")
             End Try
         End With
     End Sub

@@ -152,9 +152,9 @@ Public Class frmAction
                 ' An empty description, including Cancel, leaves the code unchanged.
                 If Len(siDescription) > 0 Then
                     Dim bDefault As Boolean = False
-                    ' Carries over the current default flag shown in the row.
+                    ' Carries over the current default and sales tax flags shown in the row.
                     If lstAction.SelectedItems(0).SubItems(2).Text = "Default" Then bDefault = True
-                    modMain.AddAction(lstAction.SelectedItems(0).Text, siDescription, bDefault)
+                    modMain.AddAction(lstAction.SelectedItems(0).Text, siDescription, bDefault, lstAction.SelectedItems(0).SubItems(3).Text = "Yes")
                     LoadActions()
                     DisplayActions()
                 End If
@@ -183,9 +183,10 @@ Public Class frmAction
 
         End Select
 
+        Dim xmlrdr As XmlTextReader = Nothing
         Try
             ' Open the XML file ready for reading
-            Dim xmlrdr As New XmlTextReader(dlgImportFile.FileName)
+            xmlrdr = New XmlTextReader(dlgImportFile.FileName)
             ' Stops the reader from fetching external resources referenced by the file.
             xmlrdr.XmlResolver = Nothing
             ' Deal with the elements as they are read
@@ -229,11 +230,12 @@ Public Class frmAction
                                 Case "Default"
                                     ' Expects "True"/"False" as written by CStr on export. Other
                                     ' text throws, and the inner Catch reports it and reading
-                                    ' continues.
+                                    ' continues. The record is saved again once its SalesTax is read.
                                     myAction.ActionDefault = CBool(xmlrdr.Value)
                                     myAction.Save()
                                 Case "SalesTax"
                                     myAction.SalesTax = CBool(xmlrdr.Value)
+                                    myAction.Save()
                             End Select
                         Catch ex As Exception
                             MsgBox("Failed during Action Codes Import with error " + ex.Message, MsgBoxStyle.Critical, "Import Action Codes")
@@ -247,6 +249,7 @@ Public Class frmAction
             ' Open or parse failures end the import here, skipping the success message and the
             ' reload.
             MsgBox("Failed during Action Codes Import with error " + exp.Message, MsgBoxStyle.Critical, "Import Action Codes")
+            If xmlrdr IsNot Nothing Then xmlrdr.Close()
             Exit Sub
         End Try
 
@@ -275,7 +278,7 @@ Public Class frmAction
         Try
             ' Create the new XML file
             Dim xmlwrt As XmlTextWriter
-            xmlwrt = New XmlTextWriter(dlgFile.FileName, System.Text.Encoding.ASCII)
+            xmlwrt = New XmlTextWriter(dlgFile.FileName, System.Text.Encoding.UTF8)
 
             ' Write to the file, starting with the document header
             xmlwrt.WriteStartDocument()

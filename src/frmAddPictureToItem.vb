@@ -62,8 +62,15 @@ Public Class frmAddPictureToItem
                             mypicture.SetBounds(7, 5, 112, 90)
                             mypicture.SizeMode = PictureBoxSizeMode.Zoom
                             Dim fsThumbnail As New FileStream(fi.FullName, FileMode.Open, FileAccess.Read)
-                            mypicture.Image = Image.FromStream(fsThumbnail)
-                            fsThumbnail.Close()
+                            Try
+                                ' A copy is shown, which no longer needs the stream once it is
+                                ' closed; the stream is closed even when the file is no image.
+                                Using myStreamImage As Image = Image.FromStream(fsThumbnail)
+                                    mypicture.Image = New Bitmap(myStreamImage)
+                                End Using
+                            Finally
+                                fsThumbnail.Close()
+                            End Try
                             fsThumbnail = Nothing
                             mypicture.Tag = myImage.Path
                             AddHandler mypicture.Click, AddressOf SelectImage

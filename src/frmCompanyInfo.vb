@@ -110,7 +110,7 @@ Public Class frmCompanyInfo
         'check if this company info is linked to a project 
         For Each prop As clsProperty In colProperties
             ' Projects refer to a record by its code, so a match here blocks the delete.
-            If prop.CompanyInfo = txtCode.Text Then
+            If prop.CompanyInfo = cboCode.Text Then
                 MsgBox("This Company Info is used in project " & prop.PropertyName & " and cannot be deleted", MsgBoxStyle.Exclamation, "Cannot delete Company Info that is in use")
                 Exit Sub
             End If
@@ -119,7 +119,8 @@ Public Class frmCompanyInfo
         ' Only Yes goes on. No and Cancel both stop.
         If Not MsgBox("Are you sure you want to DELETE this Company Info ?" & vbCrLf & "This action is permanent", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "Confirm Delete") = MsgBoxResult.Yes Then Exit Sub
 
-        DeleteFolder(myPath & "\" & "C_" & txtCode.Text)
+        ' The record deleted is the one picked in the list, whatever the code box now holds.
+        DeleteFolder(myPath & "\" & "C_" & cboCode.Text)
 
         BuildCompanyInfoCollection()
         grpCompany.Visible = False
@@ -147,10 +148,11 @@ Public Class frmCompanyInfo
         'then copy to directory this company info is stored in
         'NOTE: This does NOT just copy the file from the user's location
         ' to the data location but insists that the Code has been set.
-        ' So if they used a Company Info that had not been typed in yet, this will fail.
+        ' The folder of a Company Info that has not been saved yet is made here.
         Try
             ' Only the bare file name is kept in lnkImage. EditInfo joins it to myPath\C_<code> to
             ' find the copy.
+            CreateFolder(myPath & "\C_" & txtCode.Text)
             FileCopy(dlgImage.FileName, myPath & "\C_" & txtCode.Text & "\" & dlgImage.SafeFileName)
         Catch ex As Exception
         End Try
@@ -159,8 +161,10 @@ Public Class frmCompanyInfo
         'check if its a fiddly size
 
         lnkImage.Text = dlgImage.SafeFileName
-        ' The preview reads the chosen original, not the copy.
-        picImage.Image = Image.FromFile(dlgImage.FileName)
+        ' The preview reads the chosen original, not the copy, and holds no lock on it. The picture
+        ' shown before is released.
+        If picImage.Image IsNot Nothing Then picImage.Image.Dispose()
+        picImage.Image = LoadOriginalImage(dlgImage.FileName)
         ' Either side over the limit warns. For example, 600 x 80 warns on width alone.
         If picImage.Image.Width > 500 Or picImage.Image.Height > 100 Then
             MsgBox("This image is larger than the space available on the report and will be shrunk to fit", MsgBoxStyle.Information, "Image is larger than 500 x 100 pixels")

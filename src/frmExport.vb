@@ -75,7 +75,12 @@ Public Class frmExport
             ' The pictures are taken from the folder P_<project name> under myPath.
             CreateZIP(txtBackUpPath.Text, myPath & "\P_" & myProperty.PropertyName)
         Else
-            MakeXML(txtBackUpPath.Text)
+            ' A failed export has been told by MakeXML, so it is neither logged nor called completed.
+            If Not MakeXML(txtBackUpPath.Text) Then
+                Me.Enabled = True
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
         End If
 
         Me.Enabled = True
@@ -88,7 +93,7 @@ Public Class frmExport
 
     End Sub
 
-    Private Sub MakeXML(ByVal Path As String)
+    Private Function MakeXML(ByVal Path As String) As Boolean
         Dim oxw As XmlTextWriter = Nothing
         Dim myStream As StreamReader
         Dim precon As String
@@ -96,7 +101,7 @@ Public Class frmExport
         Dim NewCLMI As clsItem
 
         Try
-            oxw = New XmlTextWriter(Path, Encoding.ASCII)
+            oxw = New XmlTextWriter(Path, Encoding.UTF8)
             oxw.WriteStartDocument()
             oxw.WriteStartElement("SelnoLin") 'Main Tag
 
@@ -269,6 +274,7 @@ Public Class frmExport
             oxw.Flush()
             oxw.Close()
             oxw = Nothing
+            MakeXML = True
 
         Catch Ex As Exception
             ' Any error, including a missing statement file, ends the export here; whatever was
@@ -280,7 +286,7 @@ Public Class frmExport
             oxw = Nothing
         End Try
 
-    End Sub
+    End Function
 
     Private Sub frmExport_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Dim MyRoom As clsRoom

@@ -34,7 +34,7 @@ Public Class frmImport
 
             Else
 
-                ImportFileType = Microsoft.VisualBasic.Right(.SafeFileName, 3)
+                ImportFileType = LCase(Microsoft.VisualBasic.Right(.SafeFileName, 3))
 
                 Select Case ImportFileType
 
@@ -62,7 +62,7 @@ Public Class frmImport
 
     Private Sub GetProjectName()
 
-        Dim xmlfileReader As Xml.XmlTextReader
+        Dim xmlfileReader As Xml.XmlTextReader = Nothing
         Dim strCurColumn As String = ""
         Dim strCurVal As String = ""
         Dim lngRecNo As Integer = 0
@@ -116,7 +116,7 @@ Public Class frmImport
             xmlfileReader.Close()
 
         Catch ex As Exception
-
+            If xmlfileReader IsNot Nothing Then xmlfileReader.Close()
         End Try
 
     End Sub
@@ -126,7 +126,8 @@ Public Class frmImport
 
         Dim zipFile As New FileInfo(dlgFile.FileName)
 
-        cboProject.Text = Mid(zipFile.Name, 1, zipFile.Name.Length - 13)
+        ' A name shorter than the default "<project>_MM.dd.yy.zip" leaves the project name to the user.
+        cboProject.Text = Mid(zipFile.Name, 1, Math.Max(zipFile.Name.Length - 13, 0))
 
     End Sub
 
@@ -195,12 +196,12 @@ Public Class frmImport
     Private Function ImportProjectXML() As Boolean
 
         Dim boolSuccess As Boolean = False
+        Dim xmlfileReader As Xml.XmlTextReader = Nothing
 
         Try
 
             'Read the xml doc and copy the data set
 
-            Dim xmlfileReader As Xml.XmlTextReader
             Dim strCurColumn As String = ""
             Dim strCurVal As String = ""
             Dim lngRecNo As Integer = 0
@@ -441,7 +442,10 @@ Public Class frmImport
 
                         Catch ex As Exception
 
+                            ' The import stops at the first value that fails, and is not called completed.
                             MsgBox("Failed during Project Import with error " & ex.Message, MsgBoxStyle.Critical, "Import Project")
+                            xmlfileReader.Close()
+                            Exit Function
 
                         End Try
 
@@ -454,6 +458,7 @@ Public Class frmImport
         Catch ex As Exception
 
             MsgBox("Failed during Project Import with error " & ex.Message, MsgBoxStyle.Critical, "Import Project")
+            If xmlfileReader IsNot Nothing Then xmlfileReader.Close()
             Exit Function
 
         End Try

@@ -94,7 +94,8 @@ Public Class frmMain
         pnlItems.Height = ((Me.Height - pnlTop.Height - pnlBase.Height) - 75)
         pnlItems.Width = Me.Width - pnlSide.Width
 
-        gvItems.Visible = True
+        ' The grid shows only while a room is selected, as AfterSelect sets it.
+        gvItems.Visible = tvwProperty.SelectedNode IsNot Nothing AndAlso tvwProperty.SelectedNode.Level = 1
         gvItems.Top = 0
         gvItems.Left = 0
 
@@ -272,6 +273,9 @@ Public Class frmMain
         Dim destGraphics As Graphics = Graphics.FromImage(destRect)
 
         destGraphics.DrawImage(SourceImage, 0, 0, destRect.Width + 1, destRect.Height + 1)
+        ' Callers hand in an image loaded from file for this thumbnail alone, so it is released here.
+        destGraphics.Dispose()
+        SourceImage.Dispose()
 
         Return destRect
 
@@ -676,7 +680,9 @@ Public Class frmMain
         Try
             ' This path must match the folder naming used by AddRoom and ReSequenceRooms. It is
             ' built from the node Tag and the room name.
-            DeleteFolder(myProperty.DataPath & "\R_" & Format(tvwProperty.SelectedNode.Tag, "0000") & "_" & myRoom.RoomName)
+            If Not DeleteFolder(myProperty.DataPath & "\R_" & Format(tvwProperty.SelectedNode.Tag, "0000") & "_" & myRoom.RoomName) Then
+                MsgBox("Room '" & myRoom.RoomName & "' could not be deleted completely", MsgBoxStyle.Exclamation, "Delete Room")
+            End If
             WriteLog("Deleted Room " & tvwProperty.SelectedNode.Text)
 
             myProperty.Load(True)
@@ -1311,7 +1317,9 @@ Public Class frmMain
         Try
             ' The folder name carries both the index and the name. Load then picks the new room up
             ' from disk.
-            CreateFolder(myProperty.DataPath & "\R_" & Format(LastRoom, "0000") & "_" & NewRoom)
+            If Not CreateFolder(myProperty.DataPath & "\R_" & Format(LastRoom, "0000") & "_" & NewRoom) Then
+                MsgBox("Room '" & NewRoom & "' could not be added", MsgBoxStyle.Exclamation, "Add a Room")
+            End If
             WriteLog("Added Room " & NewRoom)
 
             myProperty.Load(True)

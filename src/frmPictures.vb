@@ -60,6 +60,8 @@ Public Class frmPictures
                 cboRoom.Enabled = False
             End If
         End If
+        ' In a title box these keys edit the text and delete no picture.
+        If TypeOf ActiveControl Is TextBox Then Exit Sub
         If e.Control And e.KeyCode = Keys.X Then
             DeleteImages()
         End If
@@ -124,7 +126,11 @@ Public Class frmPictures
     ''' to load is skipped without stopping the rest.
     ''' </summary>
     Private Sub DisplayImages()
-        'clear out the screen
+        'clear out the screen, releasing the panels and pictures shown before
+        For Each MyOldPanel As Control In pnlFlow.Controls.Cast(Of Control)().ToList()
+            CType(MyOldPanel.Controls("PictureBox"), PictureBox).Image.Dispose()
+            MyOldPanel.Dispose()
+        Next
         pnlFlow.Controls.Clear()
 
         'now add the images
@@ -169,8 +175,15 @@ Public Class frmPictures
                             MyPictureBox.SetBounds(17, 5, 112, 90)
                             MyPictureBox.SizeMode = PictureBoxSizeMode.Zoom
                             MyStream = New IO.FileStream(MyFile.FullName, IO.FileMode.Open, IO.FileAccess.Read)
-                            MyPictureBox.Image = Image.FromStream(MyStream)
-                            MyStream.Close()
+                            Try
+                                ' A copy is shown, which no longer needs the stream once it is
+                                ' closed; the stream is closed even when the file is no image.
+                                Using myStreamImage As Image = Image.FromStream(MyStream)
+                                    MyPictureBox.Image = New Bitmap(myStreamImage)
+                                End Using
+                            Finally
+                                MyStream.Close()
+                            End Try
                             MyStream = Nothing
                             ' The tag holds "fullpath|title". Readers split on "|" and take part 0
                             ' as the path and part 1 as the title. For example "C:\p\a.jpg|Sofa"
@@ -229,6 +242,7 @@ Public Class frmPictures
                             MySizeLabel.Text = Format(ImageSize(MyIm), "###,##0") & " KB"
                             MySizeLabel.SetBounds(137, 80, 50, 20)
                             MySizeLabel.TextAlign = ContentAlignment.MiddleLeft
+                            MyIm.Dispose()
                             MyIm = Nothing
 
                             pnlFlow.Controls.Add(MyPanel)
@@ -536,8 +550,6 @@ ReloadImages:
                                     'need to remove it from that item
                                     MyItem.PictureFile = ""
                                     MyRoom.SaveItem(MyItem)
-                                    ' Only the first matching item in each room is unlinked.
-                                    Exit For
                                 End If
                             Next
                         End If

@@ -40,6 +40,7 @@ Public Class frmPrint
         BoldUnderline = FontStyle.Bold Or FontStyle.Underline
         ' Rebuilt on every call, so every page heading drawn with myHeaderFont is bold and
         ' underlined.
+        myHeaderFont.Dispose()
         myHeaderFont = New Font("Calibri", 12, BoldUnderline)
 
         myImageWidth = 0
@@ -83,6 +84,7 @@ Public Class frmPrint
 
                 '.. print image
                 e.Graphics.DrawImage(picImage, 5, 5, myImageWidth, myImageHeight)
+                picImage.Dispose()
 
             Catch ex As Exception
                 'do nothing
@@ -95,6 +97,7 @@ Public Class frmPrint
             'print company name
             CompNameFont = New System.Drawing.Font("Calibri", 12, FontStyle.Bold)
             e.Graphics.DrawString(myCompanyInfo.CompanyName, CompNameFont, Brushes.Black, x1, y1)
+            CompNameFont.Dispose()
 
             'print company information
             e.Graphics.DrawString(myCompanyInfo.Info, myInfoFont, Brushes.Black, x1, 35)
@@ -257,6 +260,7 @@ Public Class frmPrint
                     'bump up index (but don't go over 19)
                     If myIndex < 19 Then myIndex = myIndex + 1
                     Line = "" 'clear out string
+                    LineLen = 0
                 Else
                     Line = Line & Mid(strTmp, myIndex2, 1)
                 End If
@@ -275,18 +279,13 @@ Public Class frmPrint
                     If LineLen > 0 Then
                         myStatementLines(myIndex) = Mid(Line, 1, LineLen)
                         If myIndex < 19 Then myIndex = myIndex + 1
+                        'continue after the text already stored: Line began Len(Line) characters
+                        'back, and its first LineLen characters are stored, so the scan steps back
+                        'to just before the first character not yet stored and Next steps onto it.
+                        'The text after the break is then read again into the next line.
+                        myIndex2 = myIndex2 - Len(Line) + LineLen
                         'strip out line from string
                         Line = ""
-                        'continue after the text already stored
-                        myIndex2 = 0
-                        ' Every stored line is as long as the text it used up, because the space
-                        ' added after a line-feed line takes the place of the line feed. Summing
-                        ' the lengths puts the scan just before the first character not yet
-                        ' stored, and Next steps onto it, so the text after the break is read
-                        ' again into the next line.
-                        For myIndex3 = 0 To 19
-                            myIndex2 = myIndex2 + Len(myStatementLines(myIndex3))
-                        Next
                         LineLen = 0
                     Else
                         myStatementLines(myIndex) = Line
@@ -534,7 +533,7 @@ Public Class frmPrint
         iTotalPages = 1
         For Each myRoom In myProperty.Rooms
             If myRoom.colItems.Count Mod 32 = 0 Then
-                iTotalPages = iTotalPages + 1
+                iTotalPages = iTotalPages + Math.Max(1, myRoom.colItems.Count \ 32)
             Else
                 iTotalPages = iTotalPages + Int(myRoom.colItems.Count / 32) + 1
             End If
@@ -591,9 +590,9 @@ Public Class frmPrint
             PageIndex = PageIndex + 1
             e.HasMorePages = True
 
-            ' Printing stops only when no room is mid-continuation and the page count from
-            ' TotalPages is reached.
-            If iStartItem = 0 AndAlso PageIndex > TotalPages() Then
+            ' Printing stops only when no room is mid-continuation and every room has been
+            ' printed.
+            If iStartItem = 0 AndAlso iRoom > myProperty.Rooms.Count Then
                 e.HasMorePages = False
             End If
         End If

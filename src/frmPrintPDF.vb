@@ -498,6 +498,7 @@ Public Class frmPrintPDF
         End Try
         x = left_margin
         y += 15
+        If img IsNot Nothing Then img.Dispose()
         img = Nothing
 
     End Sub
@@ -603,7 +604,7 @@ Public Class frmPrintPDF
                 ' An unchecked Action, Make/Model or Serial column hands its width and character
                 ' limit to Description. For example, with Action unchecked, Description allows
                 ' 48+10=58 characters and the next column starts 210+60=270 points after it.
-                ' Make/Model and Serial absorb each other the same way.
+                ' Make/Model and Serial absorb each other the same way when Description is not printed.
                 Select Case n
                     Case 3
                         If Not lstColumns.GetItemChecked(2) Then
@@ -619,12 +620,12 @@ Public Class frmPrintPDF
                             PriorWidth += Columns(5).Width
                         End If
                     Case 4
-                        If Not lstColumns.GetItemChecked(5) Then
+                        If Not lstColumns.GetItemChecked(5) And Not lstColumns.GetItemChecked(3) Then
                             PC.MaxLength += Columns(5).MaxLength
                             PriorWidth += Columns(5).Width
                         End If
                     Case 5
-                        If Not lstColumns.GetItemChecked(4) Then
+                        If Not lstColumns.GetItemChecked(4) And Not lstColumns.GetItemChecked(3) Then
                             PC.MaxLength += Columns(4).MaxLength
                             PriorWidth += Columns(4).Width
                         End If
@@ -745,7 +746,7 @@ Public Class frmPrintPDF
                             For m As Integer = 0 To UBound(lines)
                                 gfx.DrawString(lines(m), usefont, Brushes.Black, PC.x, y)
                                 NewDetailLine(document, gfx, page, room.RoomName, x, y, True, False)
-                                yEnd = yTop + 10 * UBound(lines)
+                                If yTop + 10 * UBound(lines) > yEnd Then yEnd = yTop + 10 * UBound(lines)
                             Next
                         Case "Model"
                             lines = Split(WordWrap(gfx, item.Make & " " & item.Model, PC.MaxLength), "|")
@@ -825,6 +826,9 @@ Public Class frmPrintPDF
                 Next
                 gfx.DrawLine(Pens.LightGray, left_margin, y + 5, right_margin, y + 5)
                 NewDetailLine(document, gfx, page, RoomName, x, y, False, True)
+                Footer(page, gfx)
+                page.Close()
+            Else
                 Footer(page, gfx)
                 page.Close()
             End If
@@ -1118,7 +1122,7 @@ Public Class frmPrintPDF
         Width = rect.Width - 30
         Height = rect.Height - 40
         ' Fits the picture inside the slot less 30 points of width and 40 of height, keeping
-        ' aspect ratio. For example, a 4000×3000 photo in a 500×250 slot gets 470×352, which is
+        ' aspect ratio. For example, a 4000×3000 photo in a 336×250 slot gets 306×229, which is
         ' too tall, so it becomes 280×210.
         Dim iHeight As Integer = (img.PixelHeight * Width) / img.PixelWidth
         If iHeight > Height Then
@@ -1524,47 +1528,7 @@ ShowExcel:
             For Each item As clsItem In room.colItems
                 ' Only items whose picture file exists take a slot.
                 If File.Exists(item.PictureFile) Then
-                    Try
-                        Select Case seq
-
-                            Case 1
-                                ImgRect = New XRect(left_margin, y - 7, 500, 250)
-                                ' The caption sits 225 points below the slot top, under the image,
-                                ' and the description is cut to 60 characters.
-                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, left_margin, y + 225)
-
-                            Case 2
-                                ImgRect = New XRect(x1, y - 7, 500, 250)
-                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, x1, y + 225)
-
-                            Case 3
-                                ImgRect = New XRect(left_margin, y1, 500, 250)
-                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, left_margin, y1 + 225)
-
-                            Case 4
-                                ImgRect = New XRect(x1, y1, 500, 250)
-                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, x1, y1 + 225)
-                        End Select
-                    Catch
-                    End Try
-                    seq += 1
-
-                    Dim bmap As System.Drawing.Bitmap
-                    If chkGrayScale.Checked Then
-                        bmap = GrayScaleImage(System.Drawing.Image.FromFile(Path.GetFullPath(item.PictureFile)))
-                        ' The image is re-saved beside the original with "_R" appended, grayscale
-                        ' when chosen. It is drawn from that copy and then deleted.
-                        bmap.Save(Path.GetFullPath(item.PictureFile & "_R"))
-                    Else
-                        bmap = CType(System.Drawing.Image.FromFile(Path.GetFullPath(item.PictureFile)), System.Drawing.Bitmap)
-                        bmap.Save(Path.GetFullPath(item.PictureFile & "_R"))
-                    End If
-                    DrawPicture(gfx, ImgRect, item.PictureFile & "_R")
-                    Try
-                        File.Delete(item.PictureFile & "_R")
-                    Catch
-                    End Try
-                    ' After the fourth picture a new page is started for the same room.
+                    ' A fifth picture starts a new page for the same room.
                     If seq > 4 Then
                         seq = 1
                         page = NewPage(document)
@@ -1574,6 +1538,49 @@ ShowExcel:
                         gfx.DrawString(room.RoomName, FontLargeBold, Brushes.Black, x, y)
                         NewDetailLine(document, gfx, page, RoomName, x, y, False, False)
                     End If
+                    Try
+                        Select Case seq
+
+                            Case 1
+                                ImgRect = New XRect(left_margin, y - 7, x1 - left_margin, 250)
+                                ' The caption sits 225 points below the slot top, under the image,
+                                ' and the description is cut to 60 characters.
+                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, left_margin, y + 225)
+
+                            Case 2
+                                ImgRect = New XRect(x1, y - 7, x1 - left_margin, 250)
+                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, x1, y + 225)
+
+                            Case 3
+                                ImgRect = New XRect(left_margin, y1, x1 - left_margin, 250)
+                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, left_margin, y1 + 225)
+
+                            Case 4
+                                ImgRect = New XRect(x1, y1, x1 - left_margin, 250)
+                                gfx.DrawString("Item " & item.Index + 1 & " " & TruncateTextWithEllipsis(item.Description, 60), FontSmallReg, Brushes.Black, x1, y1 + 225)
+                        End Select
+                    Catch
+                    End Try
+                    seq += 1
+
+                    Dim bmap As System.Drawing.Bitmap
+                    If chkGrayScale.Checked Then
+                        Dim myColourImage As System.Drawing.Image = System.Drawing.Image.FromFile(Path.GetFullPath(item.PictureFile))
+                        bmap = GrayScaleImage(myColourImage)
+                        myColourImage.Dispose()
+                        ' The image is re-saved beside the original with "_R" appended, grayscale
+                        ' when chosen. It is drawn from that copy and then deleted.
+                        bmap.Save(Path.GetFullPath(item.PictureFile & "_R"))
+                    Else
+                        bmap = CType(System.Drawing.Image.FromFile(Path.GetFullPath(item.PictureFile)), System.Drawing.Bitmap)
+                        bmap.Save(Path.GetFullPath(item.PictureFile & "_R"))
+                    End If
+                    bmap.Dispose()
+                    DrawPicture(gfx, ImgRect, item.PictureFile & "_R")
+                    Try
+                        File.Delete(item.PictureFile & "_R")
+                    Catch
+                    End Try
                 End If
             Next
         Next

@@ -49,7 +49,7 @@ Public Class frmProject
                 End If
             Next
         Catch ex As Exception
-
+            MsgBox("Your projects could not all be listed with error " & ex.Message, MsgBoxStyle.Exclamation, "Projects")
         End Try
     End Sub
 

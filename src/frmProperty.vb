@@ -40,12 +40,14 @@ Public Class frmProperty
             chkCumulative.Checked = myProperty.CumulativeOP
             chkSalesTaxPlus.Checked = myProperty.SalesTaxOP
             'Photos
+            ' The project's choice is kept even while the preference hides the box.
+            chkPictures.Checked = myProperty.IncludePictures
             If mySettings.IncludePictures Then
                 chkPictures.Visible = True
-                chkPictures.Checked = myProperty.IncludePictures
             End If
 
         Catch ex As Exception
+            MsgBox("Some details of this project could not be shown with error " & ex.Message, MsgBoxStyle.Exclamation, "Project Details")
 
         End Try
     End Sub
@@ -53,7 +55,7 @@ Public Class frmProperty
     Private Sub frmProperty_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         grpDepreciation.Visible = True
         grpOverheadProfit.Visible = False
-        chkPictures.Visible = True
+        chkPictures.Visible = False
         'Populate the Company Comboboxes
         PopulateCompanyInfo()
         PopulateStatements()

@@ -73,11 +73,17 @@ Public Class frmStatements
                 Exit Sub
             End If
 
-            grpStatement.Visible = True
             ' This creates the file at once, holding whatever the editor currently shows, so the
-            ' name is taken even if Save is never pressed.
-            rText.SaveFile(myPath & "\S_Statements\" & S & ".stx", RichTextBoxStreamType.PlainText)
-            rText.LoadFile(myPath & "\S_Statements\" & S & ".stx", RichTextBoxStreamType.PlainText)
+            ' name is taken even if Save is never pressed. A name that cannot be a file name is
+            ' refused.
+            Try
+                rText.SaveFile(myPath & "\S_Statements\" & S & ".stx", RichTextBoxStreamType.PlainText)
+                rText.LoadFile(myPath & "\S_Statements\" & S & ".stx", RichTextBoxStreamType.PlainText)
+            Catch ex As Exception
+                MsgBox("Sorry an Opening Statement cannot be named " & S & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Cannot add a new Opening Statement")
+                Exit Sub
+            End Try
+            grpStatement.Visible = True
 
             myStatement = New clsStatement
             myStatement.Name = S
@@ -145,11 +151,11 @@ Public Class frmStatements
         End If
 
         ' Create the file
-        Dim writer As System.Xml.XmlTextWriter
+        Dim writer As System.Xml.XmlTextWriter = Nothing
         Dim SoL As clsStatement
         Try
             ' The all-pages flag is not written, so it does not survive an export and import.
-            writer = New System.Xml.XmlTextWriter(dlgFile.FileName, System.Text.Encoding.ASCII)
+            writer = New System.Xml.XmlTextWriter(dlgFile.FileName, System.Text.Encoding.UTF8)
             writer.WriteStartDocument()
             writer.WriteStartElement("SelnoLinStatements")
             For Each SoL In colStatements
@@ -177,6 +183,7 @@ Public Class frmStatements
         Catch Excep As Exception
             MsgBox("Export failed with error " & Excep.Message, _
             MsgBoxStyle.Exclamation, "Export Error")
+            If writer IsNot Nothing Then writer.Close()
             Exit Sub
         End Try
 
@@ -200,7 +207,7 @@ Public Class frmStatements
         If dlgImportFile.ShowDialog <> DialogResult.OK Then Exit Sub
 
         ' Open the file
-        Dim reader As System.Xml.XmlTextReader
+        Dim reader As System.Xml.XmlTextReader = Nothing
         Try
             reader = New System.Xml.XmlTextReader(dlgImportFile.FileName)
             ' A file with a DTD makes Read throw, and no external resources are resolved.
@@ -265,6 +272,7 @@ Public Class frmStatements
             reader.Close()
         Catch oExcep As Exception
             MsgBox("Failed during Statements Import with error " & oExcep.Message, MsgBoxStyle.Critical, "Import Action Codes")
+            If reader IsNot Nothing Then reader.Close()
             Exit Sub
         End Try
         MsgBox("Your Statements have been imported", MsgBoxStyle.Information, "Import complete")

@@ -5,6 +5,7 @@ Imports System.Text
 Module modFaceBook
     Private objFB = New FB_Claim.Facebook("YOUR_FACEBOOK_APP_ID")
     Public Function FaceBookPost() As Integer
+        Dim bRetried As Boolean = False
 
         While True
             Try
@@ -43,11 +44,12 @@ Module modFaceBook
 
                 Return 0
             Catch ex As Exception
-                If ex.Message.StartsWith("The remote name could not be resolved") Then
+                If ex.Message.StartsWith("The remote name could not be resolved") Or bRetried Then
                     Return 1
                 End If
-                'Error - delete token file and try again
+                'Error - delete token file and try again, once
                 DeleteTokenFile()
+                bRetried = True
             End Try
         End While
 

@@ -267,6 +267,7 @@ Module modMain
                                 ' This is always JPEG data, written under the original file name
                                 ' whatever its extension was.
                                 SaveResizedImage(myOriginalImage, myPath & "\P_" & myProperty.PropertyName & "\" & objfileInfo.Name)
+                                myOriginalImage.Dispose()
                                 myOriginalImage = Nothing
                             Else
                                 System.IO.File.Copy(objfileInfo.FullName, myPath & "\P_" & myProperty.PropertyName & "\" & objfileInfo.Name)
@@ -392,7 +393,9 @@ Module modMain
         Try
             ' ByRef swaps in the smaller bitmap for the caller. On failure img stays as it was,
             ' which the caller's loop relies on. For example, 2000x1500 at 0.9 becomes 1800x1350.
+            Dim myLargerImage As Image = img
             img = New Bitmap(img, New Size(img.Size.Width * factor, img.Size.Height * factor))
+            myLargerImage.Dispose()
         Catch ex As Exception
         End Try
 
@@ -561,13 +564,14 @@ Module modMain
 
     End Sub
 
-    Public Sub AddAction(ByVal Code As String, ByVal Description As String, ByVal CodeDefault As Boolean)
+    Public Sub AddAction(ByVal Code As String, ByVal Description As String, ByVal CodeDefault As Boolean, Optional ByVal CodeSalesTax As Boolean = False)
 
         Dim myAction As New clsAction
         myAction.ActionCode = Code
         myAction.ActionDescription = Description
         myAction.DataPath = myPath & "\A_Actions"
         myAction.ActionDefault = CodeDefault
+        myAction.SalesTax = CodeSalesTax
         myAction.Save()
         colActions.Add(myAction)
 
@@ -623,9 +627,11 @@ Module modMain
 
     Public Function CreateZipArchive(ByVal sTargetPath As String, ByVal listOfFiles As Collection) As Boolean
 
+        Dim zipStream As ICSharpCode.SharpZipLib.Zip.ZipOutputStream = Nothing
+        Dim readStream As System.IO.FileStream = Nothing
         Try
 
-            Dim zipStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(sTargetPath))
+            zipStream = New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(sTargetPath))
             ' Level 9 is the strongest compression, and it is slower than the level 3 that
             ' CreateZIP uses.
             zipStream.SetLevel(9)
@@ -639,7 +645,7 @@ Module modMain
                 Dim theEntry As ICSharpCode.SharpZipLib.Zip.ZipEntry = New ICSharpCode.SharpZipLib.Zip.ZipEntry(sFilename)
                 theEntry.DateTime = DateTime.Now
                 zipStream.PutNextEntry(theEntry)
-                Dim readStream As System.IO.FileStream = System.IO.File.OpenRead(CurrentFile)
+                readStream = System.IO.File.OpenRead(CurrentFile)
                 Dim sLength As Integer = 0
                 sLength = readStream.Read(byteBuffer, 0, byteBuffer.Length)
                 Do While (sLength > 0)
@@ -653,7 +659,10 @@ Module modMain
             zipStream.Close()
 
         Catch ex As Exception
-            ' Any failure gives False. Entries written before it remain in the partly built file.
+            ' Any failure gives False. Entries written before it remain in the partly built file,
+            ' which is closed with the file being read.
+            If readStream IsNot Nothing Then readStream.Close()
+            If zipStream IsNot Nothing Then zipStream.Close()
             CreateZipArchive = False
             Exit Function
         End Try

@@ -122,6 +122,36 @@ Public Class ExportImportTests
     End Sub
 
     <Fact>
+    Public Sub FailedExportOrImportIsToldAndNotCalledCompletedAndAShortZipNameIsTaken()
+        Ui.Run(Sub()
+                   ' The statement's file is missing, so the export fails part-way.
+                   Dim elm As clsProperty = Data.MakeProject("Elm", "Kitchen")
+                   elm.OpeningStatement = "Gone"
+                   elm.Save()
+                   Dim bad As String = Path.Combine(myPath, "bad.xml")
+                   File.WriteAllText(bad, "<SelnoLin><Project>Bad<Name>Pat</Name><TaxRate>abc</TaxRate><Rooms><RoomName>Den</RoomName></Rooms></Project></SelnoLin>")
+                   Dim zip As String = Path.Combine(myPath, "jones.zip")
+                   CreateZIP(zip, myPath & "\P_Elm")
+                   Ui.Start()
+                   Dim list As frmProject = Ui.OpenForm(Of frmProject)()
+                   ExportProject(list, "Elm", Path.Combine(myPath, "Elm.xml"), False)
+                   Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Export Error: Export failed with error"))
+                   ImportProject(list, bad, "Bad", Ui.Press("OK"))
+                   Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Import Project: Failed during Project Import with error"))
+                   Assert.DoesNotContain(Ui.Dialogs, Function(d) d.StartsWith("Successful:"))
+                   ' A ZIP file named otherwise than the export names it imports under the name typed.
+                   ImportProject(list, zip, "Jones", Ui.Press("OK"))
+                   Assert.Contains("Successful: Import Completed", Ui.Dialogs)
+                   Assert.Equal("1 Elm Street", File.ReadAllText(myPath & "\P_Jones\ADDRESS"))
+                   ' With the data folder gone, the list tells that it cannot read it.
+                   Directory.Move(myPath, myPath & "_moved")
+                   list.ImportAProjectToolStripMenuItem.PerformClick()
+                   Directory.Move(myPath & "_moved", myPath)
+                   Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Projects: Your projects could not all be listed"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StatementsExportAndImportBackAndRefuseAWrongFile()
         Ui.Run(Sub()
                    ' The Florida statement is written at the first start and loaded with its flag at the next.
@@ -151,6 +181,10 @@ Public Class ExportImportTests
         Ui.Run(Sub()
                    LoadActions()
                    AddStandardActions()
+                   ' Two codes carry sales tax, and one description is not plain ASCII.
+                   File.WriteAllText(myPath & "\A_Actions\CLN", "Nettoyé|False|True|")
+                   File.WriteAllText(myPath & "\A_Actions\Rep", "Replace|True|True|")
+                   LoadActions()
                    Dim xml As String = Path.Combine(myPath, "actions.xml")
                    Dim wrong As String = Path.Combine(myPath, "wrong.xml")
                    File.WriteAllText(wrong, "<Other/>")
@@ -172,7 +206,8 @@ Public Class ExportImportTests
                              Ui.Choose(wrong), Ui.Press("Yes"), Ui.Press("OK"))
                    actions.ShowDialog()
                    Assert.Equal(13, colActions.Count)
-                   Assert.Equal("Replace", File.ReadAllText(myPath & "\A_Actions\Rep").Split("|"c)(0))
+                   Assert.Equal("Replace|True|True|", File.ReadAllText(myPath & "\A_Actions\Rep"))
+                   Assert.Equal("Nettoyé|False|True|", File.ReadAllText(myPath & "\A_Actions\CLN"))
                    Assert.Contains("Import Action Codes: The file is not a valid SelnoLin Action Codes Export", Ui.Dialogs)
                End Sub)
     End Sub

@@ -108,6 +108,10 @@ Public Class PicturesTests
                                  ClickPanel(form.pnlFlow.Controls(0))
                                  ClickPanel(form.pnlFlow.Controls(1))
                                  Assert.True(form.btnDelete.Enabled)
+                                 ' Delete in a title box edits the title and deletes no picture.
+                                 form.ActiveControl = titles(1)
+                                 Data.Raise(form, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+                                 Assert.DoesNotContain(Ui.Dialogs, Function(d) d.StartsWith("Delete "))
                                  Ui.FindAll(Of CheckBox)(form.pnlFlow.Controls(0))(0).Checked = True
                                  form.cboRoom.SelectedItem = "Den"
                                  form.chkAll.Checked = True
@@ -115,7 +119,9 @@ Public Class PicturesTests
                                  Ui.FindAll(Of CheckBox)(form.pnlFlow.Controls(2))(0).Checked = True
                                  form.btnDelete.PerformClick()
                                  form.btnDelete.PerformClick()
+                                 Dim shown As Control = form.pnlFlow.Controls(0)
                                  form.btnRefresh.PerformClick()
+                                 Assert.True(shown.IsDisposed)
                                  Assert.Equal("2 pictures", form.lblCount.Text)
                                  form.cboSize.SelectedIndex = 1
                                  form.Close()
@@ -147,11 +153,18 @@ Public Class PicturesTests
                                  Assert.NotNull(company.picImage.Image)
                                  Assert.Equal("logo.png", company.lnkImage.Text)
                                  company.btnSave.PerformClick()
+                                 ' A new company's logo is kept though it was chosen before the first save.
+                                 company.cboCode.SelectedIndex = 0
+                                 company.txtCode.Text = "NEW"
+                                 company.btnImage.PerformClick()
+                                 company.btnSave.PerformClick()
                                  company.Close()
-                             End Sub, Ui.Choose(logo))
+                             End Sub, Ui.Choose(logo), Ui.Press("OK"), Ui.Choose(logo), Ui.Press("OK"))
                    Ui.OpenForm(Of frmProject)().btnCompanyInfo.PerformClick()
                    Assert.Equal("logo.png", File.ReadAllText(myPath & "\C_ACME\Image"))
                    Assert.True(File.Exists(myPath & "\C_ACME\logo.png"))
+                   Assert.True(File.Exists(myPath & "\C_NEW\logo.png"))
+                   Assert.Equal("logo.png", File.ReadAllText(myPath & "\C_NEW\Image"))
                End Sub)
     End Sub
 

@@ -95,7 +95,9 @@ Public Class ProjectListTests
                                  company.btnSave.PerformClick()
                                  company.cboCode.SelectedItem = "ACME"
                                  company.btnDelete.PerformClick()
+                                 ' The picked record is deleted, whatever the code box was changed to.
                                  company.cboCode.SelectedItem = "BETA"
+                                 company.txtCode.Text = "ACME"
                                  company.btnDelete.PerformClick()
                                  Assert.Equal({"Add New", "ACME"}, company.cboCode.Items.Cast(Of String)().ToArray())
                                  company.Close()
@@ -128,15 +130,17 @@ Public Class ProjectListTests
                                  Assert.Equal("Signed by me", statements.rText.Text)
                                  statements.chkAllPages.Checked = False
                                  statements.Button1.PerformClick()
+                                 statements.cboName.SelectedIndex = 0
                                  statements.cboName.SelectedItem = "Florida Fraud Statement"
                                  statements.btnDelete.PerformClick()
                                  statements.cboName.SelectedItem = "Terms"
                                  statements.btnDelete.PerformClick()
                                  statements.Close()
-                             End Sub, Ui.Type("Florida Fraud Statement"), Ui.Press("OK"), Ui.Type("Terms"), Ui.Press("OK"), Ui.Press("Yes"))
+                             End Sub, Ui.Type("Florida Fraud Statement"), Ui.Press("OK"), Ui.Type("Terms"), Ui.Type("Terms/Draft"), Ui.Press("OK"), Ui.Press("OK"), Ui.Press("Yes"))
                    Ui.OpenForm(Of frmProject)().btnStatement.PerformClick()
                    Assert.Contains("Cannot add a new Opening Statement: Sorry an Opening Statement with that name already exists", Ui.Dialogs)
                    Assert.Contains("Cannot delete Statement that is in use: This Statement is used in project Elm and cannot be deleted", Ui.Dialogs)
+                   Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Cannot add a new Opening Statement: Sorry an Opening Statement cannot be named Terms/Draft"))
                    Assert.False(File.Exists(myPath & "\S_Statements\Terms.stx"))
                    Assert.False(File.Exists(myPath & "\S_Statements\^Terms.stx"))
                End Sub)

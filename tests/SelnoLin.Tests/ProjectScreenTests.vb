@@ -137,6 +137,8 @@ Public Class ProjectScreenTests
                    Data.AddItem("Elm", 1, "Kitchen", 0, "Sofa", 10)
                    Dim main As frmMain = Data.OpenProject("Elm")
                    Data.SelectRoom(main, "Kitchen")
+                   File.WriteAllText(myPath & "\A_Actions\CLN", "Clean|False|True|")
+                   LoadActions()
                    Dim pick As Func(Of String, frmAction, ListViewItem) = Function(code, form) form.lstAction.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = code)
                    Ui.Answer(Sub(f As Form)
                                  Dim form As frmAction = CType(f, frmAction)
@@ -147,15 +149,19 @@ Public Class ProjectScreenTests
                                  ' Editing the default code's description keeps it the default.
                                  pick("MOV", form).Selected = True
                                  form.btnEdit.PerformClick()
+                                 ' Setting the default and editing keep a code's sales tax.
+                                 pick("CLN", form).Selected = True
+                                 form.btnEdit.PerformClick()
                                  pick("MOV", form).Selected = True
                                  form.btnSelect.PerformClick()
-                             End Sub, Ui.Type("CLN"), Ui.Press("OK"), Ui.Type("MOV"), Ui.Type("Move"), Ui.Type("Move out"))
+                             End Sub, Ui.Type("CLN"), Ui.Press("OK"), Ui.Type("MOV"), Ui.Type("Move"), Ui.Type("Move out"), Ui.Type("Clean up"))
                    Data.ClickCell(main, 0, "Act")
                    Assert.Contains("Adding a new Action Code: That Action code already exists", Ui.Dialogs)
                    Assert.Equal("MOV", CType(myRoom.colItems("K0"), clsItem).ActionCode)
                    Assert.Equal("Move out", CType(myRoom.colItems("K0"), clsItem).ActionDesc)
-                   Assert.Equal("Move out|True|", File.ReadAllText(myPath & "\A_Actions\MOV"))
-                   Assert.Equal("Replace|False|", File.ReadAllText(myPath & "\A_Actions\Rep"))
+                   Assert.Equal("Move out|True|False|", File.ReadAllText(myPath & "\A_Actions\MOV"))
+                   Assert.Equal("Replace|False|False|", File.ReadAllText(myPath & "\A_Actions\Rep"))
+                   Assert.Equal("Clean up|False|True|", File.ReadAllText(myPath & "\A_Actions\CLN"))
                    Ui.Answer(Sub(f As Form)
                                  Dim form As frmAction = CType(f, frmAction)
                                  pick("MOV", form).Selected = True
@@ -166,7 +172,7 @@ Public Class ProjectScreenTests
                    Data.ClickCell(main, 0, "Act")
                    Assert.False(File.Exists(myPath & "\A_Actions\MOV"))
                    Assert.Equal(13, colActions.Count)
-                   Assert.Equal("Replace|True|", File.ReadAllText(myPath & "\A_Actions\Rep"))
+                   Assert.Equal("Replace|True|False|", File.ReadAllText(myPath & "\A_Actions\Rep"))
                End Sub)
     End Sub
 

@@ -14,6 +14,22 @@ Public Class ReportTests
         End Using
     End Function
 
+    ''' <summary>Each word of a PDF file with its place, as poppler's pdftotext -bbox reads them.</summary>
+    Private Function PdfWords(ByVal FilePath As String) As List(Of Tuple(Of String, Double, Double))
+        Dim start As New ProcessStartInfo("pdftotext", "-bbox """ & FilePath & """ -")
+        start.UseShellExecute = False
+        start.RedirectStandardOutput = True
+        Dim words As New List(Of Tuple(Of String, Double, Double))
+        Using reader As Process = Process.Start(start)
+            For Each line As String In reader.StandardOutput.ReadToEnd().Split(ChrW(10))
+                Dim word As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(line, "xMin=""([\d.]+)"" yMin=""([\d.]+)"".*>(.*)</word>")
+                If word.Success Then words.Add(Tuple.Create(word.Groups(3).Value, CDbl(word.Groups(1).Value), CDbl(word.Groups(2).Value)))
+            Next
+            reader.WaitForExit()
+        End Using
+        Return words
+    End Function
+
     ''' <summary>Opens the report window from the project's Print menu and runs Steps in it.</summary>
     Private Sub Print(ByVal Main As frmMain, ByVal ParamArray Steps() As Action(Of Form))
         Ui.Answer(Steps)
@@ -108,6 +124,59 @@ Public Class ReportTests
                    mySettings.PDFSave = pdf
                    Print(main, Sub(f As Form) CType(f, frmPrintPDF).btnPDF.PerformClick())
                    Assert.Contains("Pursuant to s. 817.234", PdfText(pdf))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PdfReportKeepsRowsColumnsAndPicturesApartAndFourPicturesOnOnePage()
+        Ui.Run(Sub()
+                   Data.MakeReportProject(0)
+                   ' A Kitchen item whose action wraps below its description, a Make/Model that fills its
+                   ' column, and a room of four pictures, one of them wide.
+                   Dim sofa As clsItem = Data.AddItem("Elm", 1, "Kitchen", 2, "Sofa", 10)
+                   sofa.ActionDesc = "Pack out first then pack in again"
+                   sofa.Make = "Whirlpool"
+                   sofa.Model = "WX1234567"
+                   Dim kitchen As New clsRoom
+                   kitchen.DataPath = myPath & "\P_Elm\R_0001_Kitchen"
+                   kitchen.SaveItem(sofa)
+                   Data.AddItem("Elm", 1, "Kitchen", 3, "Chair", 10)
+                   Dim photos As New clsRoom
+                   photos.DataPath = myPath & "\P_Elm\R_0003_Photos"
+                   CreateFolder(photos.DataPath)
+                   For i As Integer = 0 To 3
+                       Dim item As clsItem = Data.AddItem("Elm", 3, "Photos", i, "Photo" & i, 5)
+                       item.PictureFile = Data.MakePicture(myPath & "\P_Elm\photo" & i & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                       photos.SaveItem(item)
+                   Next
+                   Using wide As New Bitmap(320, 90)
+                       wide.Save(Path.GetFullPath(myPath & "\P_Elm\photo0.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
+                   End Using
+                   Dim main As frmMain = Data.OpenProject("Elm")
+                   Dim pdf As String = Path.Combine(myPath, "Elm.pdf")
+                   mySettings.PDFSave = pdf
+                   ' Serial is not printed, so its width goes to Description alone.
+                   Print(main, Sub(f As Form)
+                                   Dim report As frmPrintPDF = CType(f, frmPrintPDF)
+                                   report.lstColumns.SetItemChecked(5, False)
+                                   report.chkIncludePictures.Checked = True
+                                   report.btnPDF.PerformClick()
+                               End Sub)
+                   Dim words As List(Of Tuple(Of String, Double, Double)) = PdfWords(pdf)
+                   Dim at As Func(Of String, Tuple(Of String, Double, Double)) = Function(w) words.First(Function(x) x.Item1 = w)
+                   Assert.True(at("Chair").Item3 > at("again").Item3, "the next row starts below the wrapped action")
+                   Assert.Equal(at("Whirlpool").Item2, at("WX1234567").Item2)
+                   Dim pages() As String = PdfText(pdf).Split(ChrW(12))
+                   Assert.Equal(1, pages.Count(Function(p) p.Contains("PICTURES") AndAlso p.Contains("Photos")))
+                   Assert.Matches("Photos +\(Pictures on page \d+\)", PdfText(pdf))
+                   ' The wide picture is drawn no wider than its column of 336 points: 320 pixels at 69 ppi or more.
+                   Dim start As New ProcessStartInfo("pdfimages", "-list """ & pdf & """")
+                   start.UseShellExecute = False
+                   start.RedirectStandardOutput = True
+                   Using lister As Process = Process.Start(start)
+                       Dim wide() As String = lister.StandardOutput.ReadToEnd().Split(ChrW(10)).Select(Function(l) l.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)).First(Function(c) c.Length > 12 AndAlso c(3) = "320")
+                       Assert.True(CInt(wide(12)) >= 69, "the wide picture stays in its column")
+                   End Using
                End Sub)
     End Sub
 
