@@ -170,7 +170,6 @@ Public Class frmPrint
         Dim myStatementLines(19) As String
         Dim Line As String
         Dim myIndex2 As Integer
-        Dim myIndex3 As Integer
 
         x = e.MarginBounds.Left
         ' Starts 40 below the top margin so the heading clears the boxes drawn by PageHeader.

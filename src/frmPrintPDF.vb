@@ -826,12 +826,9 @@ Public Class frmPrintPDF
                 Next
                 gfx.DrawLine(Pens.LightGray, left_margin, y + 5, right_margin, y + 5)
                 NewDetailLine(document, gfx, page, RoomName, x, y, False, True)
-                Footer(page, gfx)
-                page.Close()
-            Else
-                Footer(page, gfx)
-                page.Close()
             End If
+            Footer(page, gfx)
+            page.Close()
 
         Next
 
