@@ -84,7 +84,7 @@ Public Class frmAction
             MsgBox("Select the code you want to DELETE", MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Delete Action Code")
         Else
             For Each myAction As ListViewItem In lstAction.SelectedItems
-                If MsgBox("Are you sure you want to delete Action Code " + myAction.Text, MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Confirm Delete") = MsgBoxResult.Yes Then
+                If MsgBox("Are you sure you want to delete Action Code " + myAction.Text, MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Confirm Delete") = MsgBoxResult.Yes Then
                     For Each iAction As clsAction In colActions
                         If iAction.ActionCode = myAction.Text Then
                             iAction.Delete()
@@ -118,7 +118,7 @@ Public Class frmAction
 
     Private Sub btnReset_Click(sender As System.Object, e As System.EventArgs) Handles btnReset.Click
         ' Reset to the standard code list
-        Select Case MsgBox("Continuing will delete any of your own custom codes. OK ?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Reset to Standard Action Codes list")
+        Select Case MsgBox("Continuing will delete any of your own custom codes. OK ?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Reset to Standard Action Codes list")
             Case MsgBoxResult.Yes
 
             Case Else
@@ -167,13 +167,13 @@ Public Class frmAction
         ' Import a list of codes from another source
         If dlgImportFile.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
         Dim bKeep As Boolean = False
-        Select Case MsgBox("Do you want to keep your existing codes and add to them ?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Import Action Codes List")
+        Select Case MsgBox("Do you want to keep your existing codes and add to them ?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Import Action Codes List")
             Case MsgBoxResult.Cancel
 
                 Exit Sub
             Case MsgBoxResult.No
 
-                If MsgBox("All of your list will be replaced", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "Confirm Import") <> MsgBoxResult.Ok Then Exit Sub
+                If MsgBox("All of your list will be replaced", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, "Confirm Import") <> MsgBoxResult.Ok Then Exit Sub
 
             Case MsgBoxResult.Yes
 

@@ -151,7 +151,7 @@ Public Class frmImport
 
         If FolderExists(myPath & "\P_" & cboProject.Text) Then
 
-            If MsgBox("Project " & cboProject.Text & " will be overwritten - OK to continue ?", MsgBoxStyle.Question + vbAbortRetryIgnore + MsgBoxStyle.OkCancel, "Project Exists already") = MsgBoxResult.Yes Then
+            If MsgBox("Project " & cboProject.Text & " will be overwritten - OK to continue ?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Project Exists already") = MsgBoxResult.Yes Then
 
             Else
 

@@ -165,7 +165,7 @@ Public Class frmProject
             Exit Sub
         End If
 
-        If MsgBox("Continuing will permanently DELETE all records for " & lvwProjects.SelectedItems(0).Text & vbCrLf & "Are you sure you want to continue ?", MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question Or MsgBoxStyle.OkCancel, "Confrim DELETE") = MsgBoxResult.Yes Then
+        If MsgBox("Continuing will permanently DELETE all records for " & lvwProjects.SelectedItems(0).Text & vbCrLf & "Are you sure you want to continue ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNoCancel, "Confrim DELETE") = MsgBoxResult.Yes Then
             DeleteFolder(myPath & "\P_" & lvwProjects.SelectedItems(0).Text)
             ' The selected text is still the deleted name because the list is reloaded only after
             ' logging.
