@@ -129,7 +129,7 @@ Public Class clsItem
 
             ' Model 0 uses life expectancy. Every other value uses condition.
             Select Case myProperty.DepreciationModel
-                Case 0
+                Case DepreciationModel.ByAgeAndLife
                     'Use life expectancy
                     If Me.LifeExpectancy > 0 Then
                         ' Cost 216, age 2.5, life 10 gives 54. Once age passes life, this exceeds

@@ -9,7 +9,7 @@ Public Class frmPreferences
         Try
 
             ' DEPRECIATION METHOD
-            If mySettings.DepreciationModel = 0 Then
+            If mySettings.DepreciationModel = DepreciationModel.ByAgeAndLife Then
                 ' Only 0 means age basis. Any other stored value shows as condition basis and is
                 ' saved back as 1.
                 rdoAgeBasis.Checked = True
@@ -59,7 +59,7 @@ Public Class frmPreferences
     Private Sub btnSave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave1.Click
         ' ********************** DEPRECIATION CONFIGURATION ********************** 
         If rdoAgeBasis.Checked = True Then
-            mySettings.DepreciationModel = 0
+            mySettings.DepreciationModel = DepreciationModel.ByAgeAndLife
         Else
             mySettings.DepreciationModel = 1
         End If

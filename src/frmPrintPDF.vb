@@ -633,7 +633,7 @@ Public Class frmPrintPDF
                     ' and an extra Age column is pinned at 510 under the key "Age".
                     Case 6
                         ' Expected Life and Age
-                        If myProperty.DepreciationModel = 0 Then
+                        If myProperty.DepreciationModel = DepreciationModel.ByAgeAndLife Then
                             PC.Heading1 = "Expected"
                             PC.Heading2 = "Life"
                             PC1 = New clsPrintColumn
@@ -1354,7 +1354,7 @@ Public Class frmPrintPDF
                 xlWorkSheet.cells(row_num, 4) = "Description"
                 xlWorkSheet.cells(row_num, 5) = "Make / Model"
                 xlWorkSheet.cells(row_num, 6) = "Serial"
-                If myProperty.DepreciationModel = 0 Then
+                If myProperty.DepreciationModel = DepreciationModel.ByAgeAndLife Then
                     xlWorkSheet.cells(row_num, 7) = "Life Expectancy"
                     xlWorkSheet.cells(row_num, 8) = "Age"
                 Else
@@ -1381,7 +1381,7 @@ Public Class frmPrintPDF
                     End If
                     xlWorkSheet.cells(row_num, 5) = "'" & item.Make & " " & item.Model
                     xlWorkSheet.cells(row_num, 6) = "'" & item.SerialNo
-                    If myProperty.DepreciationModel = 0 Then
+                    If myProperty.DepreciationModel = DepreciationModel.ByAgeAndLife Then
                         xlWorkSheet.cells(row_num, 7) = item.LifeExpectancy
                         xlWorkSheet.cells(row_num, 8) = item.Age
                     Else
@@ -1395,7 +1395,7 @@ Public Class frmPrintPDF
                     Else
                         xlWorkSheet.cells(row_num, 10) = "=I" & row_num & "*B" & row_num
                     End If
-                    If myProperty.DepreciationModel = 0 Then
+                    If myProperty.DepreciationModel = DepreciationModel.ByAgeAndLife Then
                         ' Model 0 depreciates cost × age / life. For example, 216 × 2/8 = 54; a
                         ' life of 0 gives 0 rather than a division error.
                         xlWorkSheet.cells(row_num, 11) = "=IF(G" & row_num & "=0,0,J" & row_num & "*H" & row_num & "/G" & row_num & ")"

@@ -33,7 +33,7 @@ Public Class frmProperty
             cboStatement.Text = myProperty.OpeningStatement
 
             'Depreciation
-            If myProperty.DepreciationModel = 0 Then rdoAgeBasis.Checked = True Else rdoConditionBasis.Checked = True
+            If myProperty.DepreciationModel = DepreciationModel.ByAgeAndLife Then rdoAgeBasis.Checked = True Else rdoConditionBasis.Checked = True
             'Overhead and Profit
             txtOverhead.Value = CDec(myProperty.Overhead)
             txtProfit.Value = CDec(myProperty.Profit)
@@ -116,7 +116,7 @@ Public Class frmProperty
         End If
         myProperty.CompanyInfo = cboCompany.Text
         myProperty.OpeningStatement = cboStatement.Text
-        If rdoAgeBasis.Checked Then myProperty.DepreciationModel = 0 Else myProperty.DepreciationModel = 1
+        If rdoAgeBasis.Checked Then myProperty.DepreciationModel = DepreciationModel.ByAgeAndLife Else myProperty.DepreciationModel = 1
         myProperty.Overhead = Convert.ToSingle(txtOverhead.Value)
         myProperty.Profit = Convert.ToSingle(txtProfit.Value)
         myProperty.CumulativeOP = chkCumulative.Checked
