@@ -96,9 +96,9 @@ Public Class frmExport
     Private Function MakeXML(ByVal Path As String) As Boolean
         Dim oxw As XmlTextWriter = Nothing
         Dim myStream As StreamReader
-        Dim precon As String
+        Dim sStatement As String
         Dim myRoom As clsRoom
-        Dim NewCLMI As clsItem
+        Dim myItem As clsItem
 
         Try
             oxw = New XmlTextWriter(Path, Encoding.UTF8)
@@ -186,9 +186,9 @@ Public Class frmExport
                     Dim sFilename As String = myPath & "\S_Statements\" & myProperty.OpeningStatement & ".stx"
                     If myStatement IsNot Nothing AndAlso myStatement.AllPages Then sFilename = myPath & "\S_Statements\^" & myProperty.OpeningStatement & ".stx"
                     myStream = New StreamReader(sFilename)
-                    precon = myStream.ReadToEnd
+                    sStatement = myStream.ReadToEnd
                     myStream.Close()
-                    oxw.WriteString(precon)
+                    oxw.WriteString(sStatement)
                 End If
             End If
             oxw.WriteEndElement()
@@ -200,67 +200,67 @@ Public Class frmExport
             For Each myRoom In myProperty.Rooms
                 oxw.WriteStartElement("RoomName")
                 oxw.WriteString(myRoom.RoomName)
-                For Each NewCLMI In myRoom.colItems
+                For Each myItem In myRoom.colItems
                     ' The Item text is the item's Index, followed by its field elements.
                     oxw.WriteStartElement("Item")
-                    oxw.WriteString(CStr(NewCLMI.Index))
+                    oxw.WriteString(CStr(myItem.Index))
 
                     oxw.WriteStartElement("Qty")
-                    oxw.WriteString(CStr(NewCLMI.Qty))
+                    oxw.WriteString(CStr(myItem.Qty))
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("ActionCode")
-                    oxw.WriteString(NewCLMI.ActionCode)
+                    oxw.WriteString(myItem.ActionCode)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("ActionDesc")
-                    oxw.WriteString(NewCLMI.ActionDesc)
+                    oxw.WriteString(myItem.ActionDesc)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("Description")
-                    oxw.WriteString(NewCLMI.Description)
+                    oxw.WriteString(myItem.Description)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("Make")
-                    oxw.WriteString(NewCLMI.Make)
+                    oxw.WriteString(myItem.Make)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("Model")
-                    oxw.WriteString(NewCLMI.Model)
+                    oxw.WriteString(myItem.Model)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("Serial")
-                    oxw.WriteString(NewCLMI.SerialNo)
+                    oxw.WriteString(myItem.SerialNo)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("Notes")
-                    oxw.WriteString(NewCLMI.Notes)
+                    oxw.WriteString(myItem.Notes)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("Life")
-                    oxw.WriteString(CStr(NewCLMI.LifeExpectancy))
+                    oxw.WriteString(CStr(myItem.LifeExpectancy))
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("PurchaseDate")
-                    oxw.WriteString(NewCLMI.PurchaseDate)
+                    oxw.WriteString(myItem.PurchaseDate)
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("PurchasePrice")
-                    oxw.WriteString(CStr(NewCLMI.PurchasePrice))
+                    oxw.WriteString(CStr(myItem.PurchasePrice))
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("Condition")
-                    oxw.WriteString(CStr(NewCLMI.Condition))
+                    oxw.WriteString(CStr(myItem.Condition))
                     oxw.WriteEndElement()
 
                     oxw.WriteStartElement("ApplyTax")
-                    oxw.WriteString(CStr(NewCLMI.ApplyTax))
+                    oxw.WriteString(CStr(myItem.ApplyTax))
                     oxw.WriteEndElement()
 
                     ' Closes Item; the next end closes RoomName, so the start and end calls must
                     ' stay paired.
                     oxw.WriteEndElement()
-                Next NewCLMI
+                Next myItem
 
                 oxw.WriteEndElement()
             Next myRoom

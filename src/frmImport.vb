@@ -508,7 +508,7 @@ Public Class frmImport
 
 #Region "Events"
 
-    Private Sub frmRestore_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub frmImport_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         PopulateCombo()
 

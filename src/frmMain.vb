@@ -789,16 +789,16 @@ Public Class frmMain
             Exit Sub
         End If
 
-        Dim zz As String
+        Dim CellText As String
 
-        zz = gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+        CellText = gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
 
         Select Case gvItems.Columns(e.ColumnIndex).Name
 
             Case "Qty"
 
                 ' A non-numeric quantity is reset to 1 before it is stored.
-                If Not IsNumeric(zz) Then
+                If Not IsNumeric(CellText) Then
                     gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 1
                 End If
 
@@ -810,9 +810,9 @@ Public Class frmMain
                 Dim myDesc As String = ""
 
                 For Each ACT As clsAction In colActions
-                    If UCase(zz) = UCase(ACT.ActionCode) Then
+                    If UCase(CellText) = UCase(ACT.ActionCode) Then
                         bActionExists = True
-                        zz = ACT.ActionCode
+                        CellText = ACT.ActionCode
                         myDesc = ACT.ActionDescription
 
                         Exit For
@@ -820,10 +820,10 @@ Public Class frmMain
                 Next
 
                 If bActionExists Then
-                    myRoom.colItems.Item(tmpKey).ActionCode = zz
+                    myRoom.colItems.Item(tmpKey).ActionCode = CellText
                     myRoom.colItems.Item(tmpKey).ActionDesc = myDesc
                 Else
-                    If Len(zz) > 0 Then
+                    If Len(CellText) > 0 Then
 
                         Dim myResponse As MsgBoxResult
 
@@ -832,7 +832,7 @@ Public Class frmMain
                                             "New Action Code")
 
                         If myResponse = MsgBoxResult.Yes Then
-                            myRoom.colItems.Item(tmpKey).ActionCode = zz
+                            myRoom.colItems.Item(tmpKey).ActionCode = CellText
                             myRoom.colItems.Item(tmpKey).ActionDesc = ""
                             AddAction(myRoom.colItems.Item(tmpKey).ActionCode, "", False)
                             LoadActions()
@@ -859,7 +859,7 @@ Public Class frmMain
             Case "Life"
 
                 ' A non-numeric value is stored as 0.
-                If Not IsNumeric(zz) Then
+                If Not IsNumeric(CellText) Then
                     gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 0
                 End If
 
@@ -867,7 +867,7 @@ Public Class frmMain
 
             Case "Age"
 
-                If Not IsNumeric(zz) Then
+                If Not IsNumeric(CellText) Then
                     gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 0
                 End If
 
@@ -879,10 +879,10 @@ Public Class frmMain
 
                 ' Condition must be 1 to 10. Anything else, including non-numeric text, becomes
                 ' 10.
-                If Not IsNumeric(zz) Then
+                If Not IsNumeric(CellText) Then
                     gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 10
                 Else
-                    If CInt(zz) < 1 Or CInt(zz) > 10 Then gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 10
+                    If CInt(CellText) < 1 Or CInt(CellText) > 10 Then gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 10
                 End If
 
                 myRoom.colItems.Item(tmpKey).condition = gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
@@ -890,14 +890,14 @@ Public Class frmMain
             Case "Price"
 
                 ' A non-numeric price is blanked and counts as no price.
-                If Not IsNumeric(zz) Then
+                If Not IsNumeric(CellText) Then
                     gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = ""
-                    zz = 0
+                    CellText = 0
                 End If
 
                 ' The price is kept as the two-decimal text written back to the cell, for example
                 ' 12.5 becomes 12.50.
-                gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = EditPrice(zz)
+                gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = EditPrice(CellText)
                 myRoom.colItems.Item(tmpKey).purchaseprice = gvItems.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
 
             Case Else
@@ -1032,7 +1032,7 @@ Public Class frmMain
 
                             ' The tree is rebuilt, then the same node is found again by its text
                             ' so AfterSelect reloads the grid.
-                            Dim WantedProp As TreeNode = tvwProperty.SelectedNode
+                            Dim WantedNode As TreeNode = tvwProperty.SelectedNode
 
                             gvItems.Rows.Clear()
 
@@ -1040,14 +1040,14 @@ Public Class frmMain
 
                             For Each aNode As TreeNode In tvwProperty.Nodes
 
-                                If aNode.Text = WantedProp.Text Then
+                                If aNode.Text = WantedNode.Text Then
                                     tvwProperty.SelectedNode = aNode
                                     Exit For
                                 End If
 
                                 For Each nNode As TreeNode In aNode.Nodes
 
-                                    If nNode.Text = WantedProp.Text Then
+                                    If nNode.Text = WantedNode.Text Then
                                         tvwProperty.SelectedNode = nNode
                                         Exit For
                                     End If
@@ -1543,7 +1543,7 @@ Public Class frmMain
 
         ' The tree is rebuilt, then the same node is selected again by its text. The property node
         ' is checked before its rooms.
-        Dim WantedProp As TreeNode = tvwProperty.SelectedNode
+        Dim WantedNode As TreeNode = tvwProperty.SelectedNode
 
         gvItems.Rows.Clear()
 
@@ -1551,14 +1551,14 @@ Public Class frmMain
 
         For Each aNode As TreeNode In tvwProperty.Nodes
 
-            If aNode.Text = WantedProp.Text Then
+            If aNode.Text = WantedNode.Text Then
                 tvwProperty.SelectedNode = aNode
                 Exit For
             End If
 
             For Each nNode As TreeNode In aNode.Nodes
 
-                If nNode.Text = WantedProp.Text Then
+                If nNode.Text = WantedNode.Text Then
                     tvwProperty.SelectedNode = nNode
                     Exit For
                 End If

@@ -1131,7 +1131,7 @@ Public Class frmPrintPDF
         img = Nothing
     End Sub
 
-    Private Sub frmPrint_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmPrintPDF_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         grpProgress.Visible = False
         lblComfort.Visible = False
         Dim PrintColumns() As String = Split(My.Settings.PrintColumns, "|")
@@ -1159,7 +1159,7 @@ Public Class frmPrintPDF
 
     End Sub
 
-    Private Sub btnPDF_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPDF.Click
+    Private Sub btnPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPDF.Click
 
         ' Summary-only reports need no item columns.
         If lstColumns.CheckedItems.Count = 0 And Not chkSummaryOnly.Checked Then

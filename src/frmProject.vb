@@ -32,17 +32,17 @@ Public Class frmProject
     ''' </summary>
     Private Sub LoadProjects()
         Dim myDirectory As New DirectoryInfo(myPath)
-        Dim mySubDirectories As DirectoryInfo
+        Dim mySubDirectory As DirectoryInfo
         Dim myProject As clsProperty
 
         Try
             ' Cleared first so repeated calls after rename, delete or import never hold stale or
             ' duplicate entries.
             colProperties.Clear()
-            For Each mySubDirectories In myDirectory.GetDirectories()
-                If Mid(mySubDirectories.Name, 1, 2) = "P_" Then
+            For Each mySubDirectory In myDirectory.GetDirectories()
+                If Mid(mySubDirectory.Name, 1, 2) = "P_" Then
                     myProject = New clsProperty
-                    myProject.PropertyName = Mid(mySubDirectories.Name, 3, Len(mySubDirectories.Name) - 2)
+                    myProject.PropertyName = Mid(mySubDirectory.Name, 3, Len(mySubDirectory.Name) - 2)
                     myProject.DataPath = myPath & "\P_" & myProject.PropertyName
                     myProject.Load(False)
                     colProperties.Add(myProject)

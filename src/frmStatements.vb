@@ -152,23 +152,23 @@ Public Class frmStatements
 
         ' Create the file
         Dim writer As System.Xml.XmlTextWriter = Nothing
-        Dim SoL As clsStatement
+        Dim Stmt As clsStatement
         Try
             ' The all-pages flag is not written, so it does not survive an export and import.
             writer = New System.Xml.XmlTextWriter(dlgFile.FileName, System.Text.Encoding.UTF8)
             writer.WriteStartDocument()
             writer.WriteStartElement("SelnoLinStatements")
-            For Each SoL In colStatements
+            For Each Stmt In colStatements
                 writer.WriteStartElement("Statement")
                 ' The name is written as text inside Statement, ahead of the nested Text element;
                 ' import depends on this order.
-                writer.WriteString(SoL.Name)
-                If SoL.AllPages Then
+                writer.WriteString(Stmt.Name)
+                If Stmt.AllPages Then
                     ' The editor is used to read each file, so its contents are replaced during
                     ' export.
-                    rText.LoadFile(myPath & "\S_Statements\^" & SoL.Name & ".stx", RichTextBoxStreamType.PlainText)
+                    rText.LoadFile(myPath & "\S_Statements\^" & Stmt.Name & ".stx", RichTextBoxStreamType.PlainText)
                 Else
-                    rText.LoadFile(myPath & "\S_Statements\" & SoL.Name & ".stx", RichTextBoxStreamType.PlainText)
+                    rText.LoadFile(myPath & "\S_Statements\" & Stmt.Name & ".stx", RichTextBoxStreamType.PlainText)
                 End If
                 writer.WriteStartElement("Text")
                 writer.WriteString(rText.Text)
