@@ -1,8 +1,7 @@
 Module modMain
     Public LogPath As String
     ''' <summary>
-    ''' The drive letter and colon of the program folder, so an install on D: gives "D:\Contents
-    ''' King".
+    ''' The drive letter and colon of the program folder, so an install on D: gives "D:\SelnoLin".
     ''' </summary>
     Public myPath As String = Left(My.Application.Info.DirectoryPath, 2) & "\SelnoLin"
     Public myCompanyInfo As clsCompanyInfo
