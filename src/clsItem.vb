@@ -134,7 +134,7 @@ Public Class clsItem
                     If Me.LifeExpectancy > 0 Then
                         ' Cost 216, age 2.5, life 10 gives 54. Once age passes life, this exceeds
                         ' the cost.
-                        r = Me.ReplacementCost * (Me.Age / CSng(Me.LifeExpectancy))
+                        r = Me.ReplacementCost * (Me.Age / Me.LifeExpectancy)
                     Else
                         r = 0
                     End If

@@ -114,14 +114,7 @@ Public Class frmAddPictureToItem
                 End If
             Next
 
-            Dim myIndex As Integer = 0
             ' A click on the picture is applied to its parent panel, which carries the highlight.
-            If sender.GetType.Name = "PictureBox" Then
-                myIndex = sender.parent.tag
-            Else
-                myIndex = sender.tag
-            End If
-
             If sender.GetType.Name = "PictureBox" Then
                 ' sender is Object, so these member accesses are late-bound.
                 If CType(sender.parent.backcolor, Color) <> SelectedColor Then

@@ -1,9 +1,6 @@
 Imports System.IO
 Imports System.Text
-Imports System.IO.Compression
-Imports ICSharpCode.SharpZipLib.Zip
 Imports System.Xml
-Imports ICSharpCode.SharpZipLib.Checksums
 ''' <summary>
 ''' Exports the open project (myProperty) either as one XML file or, when pictures are included, as
 ''' a ZIP archive built by CreateZIP.
@@ -27,17 +24,6 @@ Public Class frmExport
         If dlgFile.ShowDialog() <> DialogResult.OK Then
             Exit Sub
         End If
-
-        Dim namestartPosition As Integer = -1
-        Dim dialogStartPosition As Integer = 1
-        Do Until namestartPosition = 0
-            If namestartPosition < 0 Then
-                dialogStartPosition = 1
-            Else
-                dialogStartPosition = namestartPosition + 1
-            End If
-            namestartPosition = InStr(dialogStartPosition, dlgFile.FileName, "\")
-        Loop
         txtBackUpPath.Text = dlgFile.FileName
     End Sub
 
@@ -46,9 +32,6 @@ Public Class frmExport
     End Sub
 
     Private Sub btnBackUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackUp.Click
-
-        Dim myStream As MemoryStream
-        Dim myZipOutstream As ZipOutputStream
 
         ' The text box is read-only and disabled, so the path can only come from the dialog.
         If txtBackUpPath.Text = "" Then
@@ -70,8 +53,6 @@ Public Class frmExport
         Me.Cursor = Cursors.WaitCursor
 
         If chkIncludePictures.Checked Then
-            myStream = New MemoryStream()
-            myZipOutstream = New ZipOutputStream(myStream)
             ' The pictures are taken from the folder P_<project name> under myPath.
             CreateZIP(txtBackUpPath.Text, myPath & "\P_" & myProperty.PropertyName)
         Else

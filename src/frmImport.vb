@@ -64,7 +64,6 @@ Public Class frmImport
 
         Dim xmlfileReader As Xml.XmlTextReader = Nothing
         Dim strCurColumn As String = ""
-        Dim strCurVal As String = ""
         Dim lngRecNo As Integer = 0
 
         Try
@@ -203,7 +202,6 @@ Public Class frmImport
             'Read the xml doc and copy the data set
 
             Dim strCurColumn As String = ""
-            Dim strCurVal As String = ""
             Dim lngRecNo As Integer = 0
             Dim objProperty As New clsProperty
             Dim objRoom As clsRoom = Nothing
@@ -361,11 +359,11 @@ Public Class frmImport
 
                                     For Each objExistingRoom As clsRoom In objProperty.Rooms
 
-                                        If CInt(objExistingRoom.Index) >= CInt(intIndex) Then intIndex = objExistingRoom.Index + 1
+                                        If objExistingRoom.Index >= intIndex Then intIndex = objExistingRoom.Index + 1
 
                                     Next
 
-                                    Dim strRoomPath As String = objProperty.DataPath & "\R_" & Format(CInt(intIndex), "0000") & "_" & xmlfileReader.Value
+                                    Dim strRoomPath As String = objProperty.DataPath & "\R_" & Format(intIndex, "0000") & "_" & xmlfileReader.Value
 
                                     If Not IsInsideFolder(objProperty.DataPath & "\", strRoomPath) Then
                                         Throw New IOException("Invalid room name: " & xmlfileReader.Value)

@@ -69,7 +69,6 @@ Public Class frmMain
     Private Sub SizeControls()
 
         Dim NewWidth As Integer
-        Dim DescriptionWidth As Integer
 
         tvwProperty.Height = pnlSide.Height - 100
 
@@ -413,12 +412,10 @@ Public Class frmMain
             ' "$##,##0.00" shows 1234.5 as $1,234.50.
             txtRoomReplace.Text = "Replacement Cost : " & Format(myRoom.ReplacementCost, "$##,##0.00")
             txtRoomDep.Text = "Depreciation : " & Format(myRoom.Depreciation, "$##,##0.00")
-            txtRoomACV.Text = "Actual Cash Value : " & Format(Format(myRoom.ACV, "$##,##0.00"), "")
+            txtRoomACV.Text = "Actual Cash Value : " & Format(myRoom.ACV, "$##,##0.00")
             pnlRoomTotals.Visible = True
 
         End If
-
-        Dim NoOfItems As Integer = 0
 
         txtReplace.Text = "Replacement Cost : " & Format(myProperty.ReplacementCost, "$##,##0.00")
         txtReplace.TextAlign = HorizontalAlignment.Right
@@ -749,7 +746,6 @@ Public Class frmMain
         Dim bNewItem As Boolean = False
 
         Dim tmpKey As String = ""
-        Dim myKey As String
 
         Try
             ' A row with no Tag has no clsItem yet. The item and its "K" key must exist before the

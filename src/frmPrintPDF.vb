@@ -16,7 +16,7 @@ Public Class frmPrintPDF
     Private FontSmallUnderline As New XFont("Verdana", 8, XFontStyle.Underline)
     Private FontSmallBoldItalic As New XFont("Verdana", 8, XFontStyle.BoldItalic)
     Private FontUnderline As New XFont("Verdana", 10, XFontStyle.Underline)
-    Private FontLargeBold = New XFont("Verdana", 12, XFontStyle.Bold)
+    Private FontLargeBold As New XFont("Verdana", 12, XFontStyle.Bold)
     Private FontBold As New XFont("Verdana", 10, XFontStyle.Bold)
     Private FontSmallBold As New XFont("Verdana", 8, XFontStyle.Bold)
     Private FontCourier As New XFont("Courier New", 8, XFontStyle.Regular)
@@ -73,8 +73,6 @@ Public Class frmPrintPDF
     Public Function MakePDFReport(ByVal FileName As String) As String
 
         Dim document As PdfDocument
-        Dim x As Integer = 10
-        Dim y As Integer = 40
 
         ' The form stays disabled while building, because RoomDetails calls Application.DoEvents
         ' and clicks would otherwise reach the buttons mid-build.
@@ -1139,7 +1137,7 @@ Public Class frmPrintPDF
         ' entries, such as a first run, ticks every column.
         If UBound(PrintColumns) > 10 Then
             For n As Integer = 0 To lstColumns.Items.Count - 1
-                lstColumns.SetItemChecked(n, IIf(PrintColumns(n) = "Y", True, False))
+                lstColumns.SetItemChecked(n, PrintColumns(n) = "Y")
             Next
         Else
             For n As Integer = 0 To lstColumns.Items.Count - 1
