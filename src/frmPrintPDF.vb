@@ -1373,7 +1373,7 @@ Public Class frmPrintPDF
                     ' The leading apostrophe makes Excel keep the value as text, so a serial such
                     ' as 0123 keeps its zero and nothing is turned into a date or number.
                     xlWorkSheet.cells(row_num, 4) = "'" & item.Description
-                    If item.Notes.Length > 0 Then
+                    If Len(item.Notes) > 0 Then
                         ' With notes, the description and notes share one cell on two lines.
                         xlWorkSheet.cells(row_num, 4) = item.Description & vbCrLf & item.Notes
                     End If
@@ -1590,7 +1590,7 @@ ShowExcel:
         End If
 
         ' For example, a 65-character description becomes its first 60 characters plus "...".
-        If source.Length > truncateAtPosition Then
+        If Len(source) > truncateAtPosition Then
             Return source.Substring(0, truncateAtPosition) & "..."
         End If
 

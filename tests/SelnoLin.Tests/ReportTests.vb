@@ -43,6 +43,11 @@ Public Class ReportTests
                    Dim main As frmMain = Data.OpenProject("Elm")
                    Dim folder As String = Path.Combine(myPath, "reports")
                    Directory.CreateDirectory(folder)
+                   ' A picture imported to Den in this session makes item 2, with no description.
+                   Data.MakePicture(Path.Combine(folder, "desk.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
+                   Data.SelectRoom(main, "Den")
+                   Ui.Answer(Ui.Choose(folder))
+                   main.ImportPicturesToThisRoomToolStripMenuItem.PerformClick()
                    Print(main, Sub(f As Form)
                                    Dim report As frmPrintPDF = CType(f, frmPrintPDF)
                                    report.btnBrowse.PerformClick()
@@ -50,7 +55,7 @@ Public Class ReportTests
                                    report.btnPDF.PerformClick()
                                End Sub, Ui.Choose(folder))
                    Dim text As String = PdfText(Path.Combine(folder, "Elm.pdf"))
-                   For Each expected As String In {"Pat Doe", "1 Elm Street", "Acme Adjusters", "12 Main Street", "Kitchen", "Den", "Toaster", "Bought in Paris", "Kettle", "Lamp", "I swear this list is true.", "Claim Number : CLM-9", "Estimate written using SelnoLin", "PICTURES", "Item 1 Toaster"}
+                   For Each expected As String In {"Pat Doe", "1 Elm Street", "Acme Adjusters", "12 Main Street", "Kitchen", "Den", "Toaster", "Bought in Paris", "Kettle", "Lamp", "I swear this list is true.", "Claim Number : CLM-9", "Estimate written using SelnoLin", "PICTURES", "Item 1 Toaster", "Item 2"}
                        Assert.Contains(expected, text)
                    Next
                    ' The every-page statement stands on each page.
@@ -201,7 +206,12 @@ Public Class ReportTests
         Ui.Run(Sub()
                    Data.MakeReportProject(0)
                    Dim main As frmMain = Data.OpenProject("Elm")
+                   ' An item added in the grid is exported without reopening the project.
+                   Data.SelectRoom(main, "Den")
+                   Data.EditCell(main, 1, "Desc", "Study desk")
                    Dim book As NPOI.XSSF.UserModel.XSSFWorkbook = ExportToExcel(main, False)
+                   Assert.Equal("Study desk", Cell(book, "Den", 13, 4).StringCellValue)
+                   Assert.Equal("SUM(L12:L13)", Cell(book, "Den", 15, 12).CellFormula)
                    Assert.Equal({"Summary", "Kitchen", "Den"}, Enumerable.Range(0, book.NumberOfSheets).Select(Function(n) book.GetSheetName(n)).ToArray())
                    Assert.Equal("Pat Doe", Cell(book, "Summary", 1, 5).StringCellValue)
                    Assert.Equal("Claim Number : CLM-9", Cell(book, "Summary", 1, 7).StringCellValue)
