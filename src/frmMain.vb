@@ -44,6 +44,8 @@ Public Class frmMain
         gvItems.Visible = False
         PrintToolStripMenuItem.Enabled = False
         myProperty.Load(True)
+        ' A room selected in the project open before is not this project's.
+        myRoom = Nothing
         ImportPicturesToolStripMenuItem.Visible = myProperty.IncludePictures
 
         lblNotes.Text = ""
@@ -682,8 +684,11 @@ Public Class frmMain
             End If
             WriteLog("Deleted Room " & tvwProperty.SelectedNode.Text)
 
+            ' The grid and room totals leave the deleted room, and the project is shown as it now is.
             myProperty.Load(True)
+            myRoom = Nothing
             BuildTreeView()
+            tvwProperty.SelectedNode = tvwProperty.Nodes(0)
         Catch
 
         End Try
@@ -1467,7 +1472,12 @@ Public Class frmMain
         myImport.ShowDialog()
         myImport.Dispose()
 
+        ' An import may have replaced this project's files, so the screen is read from them again.
+        myProperty.Load(True)
+        myRoom = Nothing
         BuildTreeView()
+        tvwProperty.SelectedNode = tvwProperty.Nodes(0)
+        LoadImagesFromFile(myProperty.PropertyName)
 
     End Sub
 

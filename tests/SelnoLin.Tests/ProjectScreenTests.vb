@@ -33,6 +33,8 @@ Public Class ProjectScreenTests
                    Assert.True(Directory.Exists(myPath & "\P_Elm\R_0002_Den"))
                    main.DeleteThisRoomAndAllItsItemsToolStripMenuItem.PerformClick()
                    Assert.False(Directory.Exists(myPath & "\P_Elm\R_0002_Den"))
+                   ' The grid and the room totals leave the deleted room.
+                   Assert.False(main.gvItems.Visible OrElse main.pnlRoomTotals.Visible)
                    ' Dragging Attic onto Kitchen puts it first and numbers the others after it.
                    Dim attic As TreeNode = main.tvwProperty.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Attic")
                    Dim dragged As New DataObject("System.Windows.Forms.TreeNode", attic)
@@ -53,6 +55,11 @@ Public Class ProjectScreenTests
                    main.RenameThisRoomToolStripMenuItem.PerformClick()
                    Data.EditCell(main, 0, "Desc", "Bread toaster")
                    Assert.Contains("|Bread toaster|", File.ReadAllText(myPath & "\P_Elm\R_0002_Galley\I_0000"))
+                   ' A project with no rooms, opened next, shows no room of this one.
+                   Data.MakeProject("Oak")
+                   Ui.Answer(Ui.Press("OK"))
+                   main.btnSaveExit.PerformClick()
+                   Assert.False(Data.OpenProject("Oak").pnlRoomTotals.Visible)
                End Sub)
     End Sub
 
