@@ -479,21 +479,25 @@ Public Class frmImport
     Private Function ImportProjectZIP() As Boolean
 
         Dim boolSuccess As Boolean = False
+        ' The archive is unpacked apart, and replaces the project only when it holds one.
+        Dim strImportPath As String = myPath & "\Import_" & cboProject.Text
 
-        ExtractZipFile(dlgFile.FileName, "", myPath & "\P_" & cboProject.Text)
+        ExtractZipFile(dlgFile.FileName, "", strImportPath)
 
-        If Not FileExists(myPath & "\P_" & cboProject.Text & "\ADDRESS") Then
+        If Not FileExists(strImportPath & "\ADDRESS") Then
 
             'the project seems to be invalid - no ADDRESS file
 
             MsgBox("The file is not a valid SelnoLin Project Export", MsgBoxStyle.Critical, "Import Project")
 
-            DeleteFolder(myPath & "\P_" & cboProject.Text)
+            DeleteFolder(strImportPath)
 
             Exit Function
 
         Else
 
+            DeleteFolder(myPath & "\P_" & cboProject.Text)
+            RenameFolder(strImportPath, myPath & "\P_" & cboProject.Text)
             boolSuccess = True
 
         End If

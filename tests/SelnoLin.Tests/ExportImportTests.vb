@@ -13,8 +13,8 @@ Public Class ExportImportTests
         List.ExportThisProjectToolStripMenuItem.PerformClick()
     End Sub
 
-    ''' <summary>Imports File from the project list into the project named Project.</summary>
-    Private Sub ImportProject(ByVal List As frmProject, ByVal File As String, ByVal Project As String, ByVal ParamArray Answers() As Action(Of Form))
+    ''' <summary>Imports File, from the project list or the project screen's Menu, into the project named Project.</summary>
+    Private Sub ImportProject(ByVal Menu As ToolStripMenuItem, ByVal File As String, ByVal Project As String, ByVal ParamArray Answers() As Action(Of Form))
         Ui.Answer(Sub(f As Form)
                       Dim import As frmImport = CType(f, frmImport)
                       import.btnFolder.PerformClick()
@@ -23,7 +23,7 @@ Public Class ExportImportTests
                       import.Close()
                   End Sub, Ui.Choose(File))
         Ui.Answer(Answers)
-        List.ImportAProjectToolStripMenuItem.PerformClick()
+        Menu.PerformClick()
     End Sub
 
     Private Function LoadProject(ByVal Name As String) As clsProperty
@@ -49,7 +49,7 @@ Public Class ExportImportTests
                    Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Successful: Export Completed"))
                    Directory.Delete(myPath & "\C_ACME", True)
                    File.WriteAllText(myPath & "\S_Statements\^Terms.stx", "Changed since")
-                   ImportProject(list, xml, "Copy", Ui.Press("OK"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, xml, "Copy", Ui.Press("OK"))
                    Assert.Contains("Successful: Import Completed", Ui.Dialogs)
                    Dim copy As clsProperty = LoadProject("Copy")
                    Assert.Equal("32801", copy.ZIP)
@@ -69,9 +69,21 @@ Public Class ExportImportTests
                    Ui.WaitFor(Function() list.lvwProjects.Items.Count = 2, "the imported project in the list")
                    ' Over an existing project only after the overwrite question.
                    File.WriteAllText(myPath & "\P_Elm\NAME", "Someone Else")
-                   ImportProject(list, xml, "Elm", Ui.Press("No"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, xml, "Elm", Ui.Press("No"))
                    Assert.Equal("Someone Else", File.ReadAllText(myPath & "\P_Elm\NAME"))
-                   ImportProject(list, xml, "Elm", Ui.Press("Yes"), Ui.Press("OK"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, xml, "Elm", Ui.Press("Yes"), Ui.Press("OK"))
+                   Assert.Equal("Pat Doe", File.ReadAllText(myPath & "\P_Elm\NAME"))
+                   ' Over the open project from its own screen: the screen, and Save, keep what was imported.
+                   Dim main As frmMain = Data.OpenProject("Elm")
+                   Ui.Answer(Sub(f As Form)
+                                 CType(f, frmProperty).txtName.Text = "Someone Else"
+                                 CType(f, frmProperty).btnSave.PerformClick()
+                             End Sub)
+                   main.EditPropertyPreferencesAndPolicyHolderDetailsToolStripMenuItem.PerformClick()
+                   ImportProject(main.DataRestoreToolStripMenuItem, xml, "Elm", Ui.Press("Yes"), Ui.Press("OK"))
+                   Assert.Contains("Pat Doe", main.txtNameAddress.Text)
+                   Ui.Answer(Ui.Press("OK"))
+                   main.btnSaveExit.PerformClick()
                    Assert.Equal("Pat Doe", File.ReadAllText(myPath & "\P_Elm\NAME"))
                End Sub)
     End Sub
@@ -84,10 +96,13 @@ Public Class ExportImportTests
                    Dim list As frmProject = Ui.OpenForm(Of frmProject)()
                    Dim zip As String = Path.Combine(myPath, "Elm_12.15.26.zip")
                    ExportProject(list, "Elm", zip, True)
-                   DeleteFolder(myPath & "\P_Elm")
-                   ImportProject(list, zip, Nothing, Ui.Press("OK"))
+                   ' Over the project, what the archive doesn't hold goes.
+                   File.Delete(myPath & "\P_Elm\toaster.jpg")
+                   CreateFolder(myPath & "\P_Elm\R_0003_Garage")
+                   ImportProject(list.ImportAProjectToolStripMenuItem, zip, Nothing, Ui.Press("Yes"), Ui.Press("OK"))
                    Assert.Contains("Successful: Import Completed", Ui.Dialogs)
                    Assert.True(File.Exists(myPath & "\P_Elm\toaster.jpg"))
+                   Assert.False(Directory.Exists(myPath & "\P_Elm\R_0003_Garage"))
                    Assert.Equal("Lamp", CType(LoadProject("Elm").Rooms(2).colItems(1), clsItem).Description)
                End Sub)
     End Sub
@@ -102,12 +117,15 @@ Public Class ExportImportTests
                    CreateZIP(wrongZip, myPath & "\C_None")
                    Ui.Start()
                    Dim list As frmProject = Ui.OpenForm(Of frmProject)()
-                   ImportProject(list, wrong, "New", Ui.Press("OK"), Ui.Press("OK"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, wrong, "New", Ui.Press("OK"), Ui.Press("OK"))
                    Assert.Contains("Import Project: The file is not a valid SelnoLin Project Export", Ui.Dialogs)
                    Dim refused As Integer = Ui.Dialogs.Count
-                   ImportProject(list, wrongZip, "Oak", Ui.Press("OK"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, wrongZip, "Oak", Ui.Press("OK"))
                    Assert.Contains("Import Project: The file is not a valid SelnoLin Project Export", Ui.Dialogs.Skip(refused))
                    Assert.False(Directory.Exists(myPath & "\P_Oak"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, wrongZip, "Elm", Ui.Press("Yes"), Ui.Press("OK"))
+                   Assert.Equal(2, Ui.Dialogs.Skip(refused).Count(Function(d) d = "Import Project: The file is not a valid SelnoLin Project Export"))
+                   Assert.True(File.Exists(myPath & "\P_Elm\ADDRESS"))
                    Ui.Answer(Sub(f As Form)
                                  Dim import As frmImport = CType(f, frmImport)
                                  import.btnRestore.PerformClick()
@@ -136,11 +154,11 @@ Public Class ExportImportTests
                    Dim list As frmProject = Ui.OpenForm(Of frmProject)()
                    ExportProject(list, "Elm", Path.Combine(myPath, "Elm.xml"), False)
                    Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Export Error: Export failed with error"))
-                   ImportProject(list, bad, "Bad", Ui.Press("OK"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, bad, "Bad", Ui.Press("OK"))
                    Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Import Project: Failed during Project Import with error"))
                    Assert.DoesNotContain(Ui.Dialogs, Function(d) d.StartsWith("Successful:"))
                    ' A ZIP file named otherwise than the export names it imports under the name typed.
-                   ImportProject(list, zip, "Jones", Ui.Press("OK"))
+                   ImportProject(list.ImportAProjectToolStripMenuItem, zip, "Jones", Ui.Press("OK"))
                    Assert.Contains("Successful: Import Completed", Ui.Dialogs)
                    Assert.Equal("1 Elm Street", File.ReadAllText(myPath & "\P_Jones\ADDRESS"))
                    ' With the data folder gone, the list tells that it cannot read it.
