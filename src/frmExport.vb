@@ -17,8 +17,8 @@ Public Class frmExport
             dlgFile.Filter = "SelnoLin Export(*.xml)|*.xml"
         End If
         ' The default name is the project name, an underscore and the date as month.day.two-digit
-        ' year.
-        dlgFile.FileName = myProperty.PropertyName & "_" & Format(Now, "MM.dd.yy")
+        ' year, with the filter's extension.
+        dlgFile.FileName = myProperty.PropertyName & "_" & Format(Now, "MM.dd.yy") & If(chkIncludePictures.Checked, ".zip", ".xml")
         dlgFile.RestoreDirectory = True
         ' On cancel the earlier chosen path stays in the text box.
         If dlgFile.ShowDialog() <> DialogResult.OK Then

@@ -1,6 +1,6 @@
 Public Class ExportImportTests
 
-    ''' <summary>Exports the highlighted project from the project list to File.</summary>
+    ''' <summary>Exports the highlighted project from the project list to File, or, when File is Nothing, under the name that the dialog proposes in the data folder.</summary>
     Private Sub ExportProject(ByVal List As frmProject, ByVal Project As String, ByVal File As String, ByVal WithPictures As Boolean)
         List.lvwProjects.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = Project).Selected = True
         Ui.Answer(Sub(f As Form)
@@ -9,7 +9,7 @@ Public Class ExportImportTests
                       export.btnBrowse.PerformClick()
                       export.btnBackUp.PerformClick()
                       export.Close()
-                  End Sub, Ui.Choose(File), Ui.Press("OK"))
+                  End Sub, If(File Is Nothing, Ui.KeepName(myPath), Ui.Choose(File)), Ui.Press("OK"))
         List.ExportThisProjectToolStripMenuItem.PerformClick()
     End Sub
 
@@ -104,6 +104,24 @@ Public Class ExportImportTests
                    Assert.True(File.Exists(myPath & "\P_Elm\toaster.jpg"))
                    Assert.False(Directory.Exists(myPath & "\P_Elm\R_0003_Garage"))
                    Assert.Equal("Lamp", CType(LoadProject("Elm").Rooms(2).colItems(1), clsItem).Description)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExportUnderTheProposedNameImportsBackUnderItsProjectName()
+        Ui.Run(Sub()
+                   Data.MakeReportProject(0)
+                   Ui.Start()
+                   Dim list As frmProject = Ui.OpenForm(Of frmProject)()
+                   ' With pictures a ZIP, without them an XML file.
+                   For Each ending As String In {".zip", ".xml"}
+                       ExportProject(list, "Elm", Nothing, ending = ".zip")
+                       Dim exported As String = Path.Combine(myPath, "Elm_" & Format(Now, "MM.dd.yy") & ending)
+                       Assert.True(File.Exists(exported), exported)
+                       File.WriteAllText(myPath & "\P_Elm\NAME", "Someone Else")
+                       ImportProject(list.ImportAProjectToolStripMenuItem, exported, Nothing, Ui.Press("Yes"), Ui.Press("OK"))
+                       Assert.Equal("Pat Doe", File.ReadAllText(myPath & "\P_Elm\NAME"))
+                   Next
                End Sub)
     End Sub
 

@@ -87,6 +87,15 @@ Friend Module Ui
                End Sub
     End Function
 
+    ''' <summary>Keeps the file name that a save dialog proposes, in Folder, and closes it with Save.</summary>
+    Public Function KeepName(ByVal Folder As String) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim owner As Object = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+                   Dim box As ComboBox = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(owner), ComboBox)
+                   Choose(Path.Combine(Folder, box.Text))(f)
+               End Sub
+    End Function
+
     Public Function FindAll(Of T As Control)(ByVal Parent As Control) As List(Of T)
         Dim found As New List(Of T)
         For Each c As Control In Parent.Controls
