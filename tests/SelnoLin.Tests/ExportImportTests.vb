@@ -44,8 +44,9 @@ Public Class ExportImportTests
                    Data.MakeReportProject(1)
                    Ui.Start()
                    Dim list As frmProject = Ui.OpenForm(Of frmProject)()
-                   Dim xml As String = Path.Combine(myPath, "Elm_backup.xml")
-                   ExportProject(list, "Elm", xml, False)
+                   ' Under the name that the export proposes.
+                   Dim xml As String = Path.Combine(myPath, "Elm_" & Format(Now, "MM.dd.yy") & ".xml")
+                   ExportProject(list, "Elm", Nothing, False)
                    Assert.Contains(Ui.Dialogs, Function(d) d.StartsWith("Successful: Export Completed"))
                    Directory.Delete(myPath & "\C_ACME", True)
                    File.WriteAllText(myPath & "\S_Statements\^Terms.stx", "Changed since")
@@ -94,8 +95,9 @@ Public Class ExportImportTests
                    Data.MakeReportProject(0)
                    Ui.Start()
                    Dim list As frmProject = Ui.OpenForm(Of frmProject)()
-                   Dim zip As String = Path.Combine(myPath, "Elm_12.15.26.zip")
-                   ExportProject(list, "Elm", zip, True)
+                   ' Under the name that the export proposes, so that the import takes the project's name from it.
+                   Dim zip As String = Path.Combine(myPath, "Elm_" & Format(Now, "MM.dd.yy") & ".zip")
+                   ExportProject(list, "Elm", Nothing, True)
                    ' Over the project, what the archive doesn't hold goes.
                    File.Delete(myPath & "\P_Elm\toaster.jpg")
                    CreateFolder(myPath & "\P_Elm\R_0003_Garage")
@@ -104,24 +106,6 @@ Public Class ExportImportTests
                    Assert.True(File.Exists(myPath & "\P_Elm\toaster.jpg"))
                    Assert.False(Directory.Exists(myPath & "\P_Elm\R_0003_Garage"))
                    Assert.Equal("Lamp", CType(LoadProject("Elm").Rooms(2).colItems(1), clsItem).Description)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub ExportUnderTheProposedNameImportsBackUnderItsProjectName()
-        Ui.Run(Sub()
-                   Data.MakeReportProject(0)
-                   Ui.Start()
-                   Dim list As frmProject = Ui.OpenForm(Of frmProject)()
-                   ' With pictures a ZIP, without them an XML file.
-                   For Each ending As String In {".zip", ".xml"}
-                       ExportProject(list, "Elm", Nothing, ending = ".zip")
-                       Dim exported As String = Path.Combine(myPath, "Elm_" & Format(Now, "MM.dd.yy") & ending)
-                       Assert.True(File.Exists(exported), exported)
-                       File.WriteAllText(myPath & "\P_Elm\NAME", "Someone Else")
-                       ImportProject(list.ImportAProjectToolStripMenuItem, exported, Nothing, Ui.Press("Yes"), Ui.Press("OK"))
-                       Assert.Equal("Pat Doe", File.ReadAllText(myPath & "\P_Elm\NAME"))
-                   Next
                End Sub)
     End Sub
 
